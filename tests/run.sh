@@ -11,11 +11,11 @@ fi
 dotnet build tests/Ekiden.Tests -nologo -v q
 if [ -z "${DISPLAY:-}" ]; then
   export DISPLAY=:95
-  Xvfb :95 -screen 0 1280x1024x24 >/dev/null 2>&1 & xvfb=$!
-  trap 'kill $xvfb' EXIT
+  Xvfb :95 -screen 0 1280x1024x24 >/dev/null 2>&1 &
   sleep 1
 fi
 openbox >/dev/null 2>&1 &
+trap 'kill $(jobs -p) 2>/dev/null' EXIT
 sleep 1
 runner=~/.nuget/packages/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe
 export HOME=$(mktemp -d) MONO_IOMAP=all

@@ -71,6 +71,16 @@ Public MustInherit Class Meet
         Ui.Run(Sub() Menu.btnInputKey.PerformClick())
     End Sub
 
+    ''' <summary>The stand-in Excel's record of the templates it opened; Shell starts it without waiting, so this waits for the count.</summary>
+    Protected Function ExcelLog(count As Integer) As String()
+        Dim log As String = Path.Combine(Folder, "excel.log")
+        Dim until As DateTime = DateTime.Now.AddSeconds(5)
+        While (Not File.Exists(log) OrElse File.ReadAllLines(log).Length < count) AndAlso DateTime.Now < until
+            Threading.Thread.Sleep(100)
+        End While
+        Return If(File.Exists(log), File.ReadAllLines(log), New String() {})
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
         Ui.Reset()
         Directory.SetCurrentDirectory(Path.GetTempPath())

@@ -156,6 +156,6 @@ Public Class OutputTests
         Assert.Equal({"TITLE"",""市民駅伝"",""10"",""入力記録確認表", "DETAIL"",""3"",""1"",""102"",""0:15:30"}, check.Take(2))
         Assert.Equal({"DETAIL"",""3"",""3"",""201"",""0:52:00", "END", ""}, check.Skip(11))
         Assert.Equal({"excel.exe base.xls", "excel.exe base.xls", "excel.exe teamlist_base.xls", "excel.exe Result_base.xls", "excel.exe ChkList_base.xls"},
-                     File.ReadAllLines("excel.log"))
+                     ExcelLog(5))
     End Sub
 End Class

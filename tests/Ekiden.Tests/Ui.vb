@@ -79,9 +79,9 @@ Public Module Ui
     Private Sub Tick(sender As Object, e As EventArgs)
         Dim top As Form = Nothing
         For Each f As Form In Application.OpenForms
-            If f.Visible AndAlso f.Modal Then top = f
+            If f.Visible AndAlso f.Modal AndAlso Not Busy.Contains(f) Then top = f
         Next
-        If top Is Nothing OrElse Busy.Contains(top) Then Return
+        If top Is Nothing Then Return
         If top IsNot Waiting Then
             If top.GetType().Name = "MessageBoxForm" Then Messages.Add(Describe(top))
             Waiting = top
