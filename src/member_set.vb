@@ -46,7 +46,7 @@ Public Class member_set
                 End If
             End If
             ' Only rows marked as runners must have a leg.
-            If grdTeamMemberList.Item(4, I).Value = 1 Then
+            If grdTeamMemberList.Item(4, I).Value <> 0 Then
                 If grdTeamMemberList.Item(5, I).Value Is Nothing Then
                     MessageBox.Show("区間が設定されていません。", "注意", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                     grdTeamMemberList.Item(5, I).Selected = True
@@ -66,10 +66,10 @@ Public Class member_set
         ' Compares each runner's leg with every other runner's leg. The first row of a clashing
         ' pair is the one selected.
         Do While I < grdTeamMemberList.Rows.Count - 1
-            If grdTeamMemberList.Item(4, I).Value = 1 Then
+            If grdTeamMemberList.Item(4, I).Value <> 0 Then
                 intKubun = grdTeamMemberList.Item(5, I).Value
                 For a = 0 To grdTeamMemberList.Rows.Count - 1 - 1
-                    If grdTeamMemberList.Item(4, a).Value = 1 Then
+                    If grdTeamMemberList.Item(4, a).Value <> 0 Then
                         If a <> I Then
                             If intKubun = grdTeamMemberList.Item(5, a).Value Then
                                 MessageBox.Show("区間が重複しています。", "注意", MessageBoxButtons.OK, MessageBoxIcon.Warning)
