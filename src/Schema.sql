@@ -19,7 +19,7 @@ FROM (SELECT (SELECT IIf(R.team_jyun > 0, R.team_jyun, Null) FROM 結果計算�
               WHERE R.taikai_id = X.taikai_id AND R.kaisu = X.kaisu AND R.kukan_id = X.kukan_id AND R.kukan_no = X.kukan_su AND R.number = X.number) AS チーム順位,
              X.taikai_id, X.kaisu, S.seq, X.bumon_name, X.number, X.team_name, X.kukan_no,
              IIf(S.seq = 0, (SELECT M.name FROM チーム詳細テーブル M
-                             WHERE M.taikai_id = X.taikai_id AND M.kaisu = X.kaisu AND M.bumon_no = X.bumon_no AND M.team_id = X.team_id AND M.kukan_no = X.kukan_no AND M.player_flg = 1),
+                             WHERE M.taikai_id = X.taikai_id AND M.kaisu = X.kaisu AND M.bumon_no = X.bumon_no AND M.team_id = X.team_id AND M.kukan_no = X.kukan_no AND M.player_flg <> 0),
              IIf(S.seq = 1, Format(C.lap, 'h:mm:ss'), IIf(S.seq = 2, Format(C.split, 'h:mm:ss'), IIf(S.seq = 3, C.jyun, C.team_jyun)))) AS val
       FROM (SELECT 0 AS seq FROM 出力パラメタ UNION ALL SELECT 1 FROM 出力パラメタ UNION ALL SELECT 2 FROM 出力パラメタ
             UNION ALL SELECT 3 FROM 出力パラメタ UNION ALL SELECT 4 FROM 出力パラメタ) AS S,
@@ -41,7 +41,7 @@ FROM (SELECT (SELECT IIf(R.team_ku_jyun > 0, R.team_ku_jyun, Null) FROM 結果�
               WHERE R.taikai_id = X.taikai_id AND R.kaisu = X.kaisu AND R.kukan_id = X.kukan_id AND R.kukan_no = X.kukan_su AND R.number = X.number) AS チーム順位,
              X.taikai_id, X.kaisu, S.seq, X.kukan_su, X.number, X.team_name, X.kukan_no,
              IIf(S.seq = 0, (SELECT M.name FROM チーム詳細テーブル M
-                             WHERE M.taikai_id = X.taikai_id AND M.kaisu = X.kaisu AND M.bumon_no = X.bumon_no AND M.team_id = X.team_id AND M.kukan_no = X.kukan_no AND M.player_flg = 1),
+                             WHERE M.taikai_id = X.taikai_id AND M.kaisu = X.kaisu AND M.bumon_no = X.bumon_no AND M.team_id = X.team_id AND M.kukan_no = X.kukan_no AND M.player_flg <> 0),
              IIf(S.seq = 1, Format(C.lap, 'h:mm:ss'), IIf(S.seq = 2, Format(C.split, 'h:mm:ss'), IIf(S.seq = 3, C.ku_jyun, C.team_ku_jyun)))) AS val
       FROM (SELECT 0 AS seq FROM 出力パラメタ UNION ALL SELECT 1 FROM 出力パラメタ UNION ALL SELECT 2 FROM 出力パラメタ
             UNION ALL SELECT 3 FROM 出力パラメタ UNION ALL SELECT 4 FROM 出力パラメタ) AS S,
