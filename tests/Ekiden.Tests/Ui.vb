@@ -87,7 +87,10 @@ Public Module Ui
             Waiting = top
             WaitingSince = DateTime.Now
         End If
-        If Steps.Count > 0 AndAlso Steps.Peek().Key(top) Then
+        ' A step acts once its window is active, as a user does (so its Activated handlers have run), or
+        ' after a second where the window manager does not activate it.
+        Dim ready As Boolean = top Is Form.ActiveForm OrElse DateTime.Now - WaitingSince > TimeSpan.FromSeconds(1)
+        If Steps.Count > 0 AndAlso ready AndAlso Steps.Peek().Key(top) Then
             Dim act As Action(Of Form) = Steps.Dequeue().Value
             ' Runs after this tick returns, so that the timer goes on ticking for the dialogs the step opens.
             Busy.Add(top)
@@ -102,7 +105,7 @@ Public Module Ui
                         Busy.Remove(top)
                     End Try
                 End Sub))
-        ElseIf DateTime.Now - WaitingSince > TimeSpan.FromSeconds(5) Then
+        ElseIf ready AndAlso DateTime.Now - WaitingSince > TimeSpan.FromSeconds(5) Then
             Failure = If(Failure, "unexpected dialog " & Describe(top) & "; messages: " & String.Join(" | ", Messages))
             top.DialogResult = DialogResult.Cancel
         End If

@@ -1,0 +1,179 @@
+Imports System.Linq
+Imports Ekiden
+
+Public Class MemberTests
+    Inherits Meet
+
+    ''' <summary>Edition (1,10) with division 1 on course 1 and team 7 in it.</summary>
+    Private Sub Team()
+        Editions()
+        Sql("INSERT INTO 部門テーブル VALUES (1, 10, 1, '一般', 1)",
+            "INSERT INTO チームテーブル VALUES (1, 10, 7, '青葉クラブ', 1, 101, 1, '代表', '係')")
+    End Sub
+
+    ''' <summary>Queues team_set (opened from the main menu), where act runs before it is closed.</summary>
+    Private Sub ExpectTeamSet(act As Action(Of team_set))
+        Ui.Expect(Of team_set)(Sub(t)
+                                   Assert.Equal(1, t.grdTeamList.Rows.Count)
+                                   act(t)
+                                   t.Cancel_Button.PerformClick()
+                               End Sub)
+    End Sub
+
+    ''' <summary>Adds a member row to member_set's grid as a user fills it in.</summary>
+    Private Sub AddMember(grid As DataGridView, name As String, sex As Integer, age As Object, runner As Boolean, leg As Integer)
+        Dim r As Integer = grid.Rows.Add()
+        grid(0, r).Value = name
+        grid(1, r).Value = sex
+        grid(2, r).Value = age
+        grid(3, r).Value = 2
+        grid(4, r).Value = runner
+        If runner Then grid(5, r).Value = leg
+    End Sub
+
+    <Fact>
+    Public Sub MembersEnteredInMemberSetAreSavedWithTheirLegs()
+        Team()
+        Start()
+        Register()
+        ExpectTeamSet(Sub(t)
+                          Assert.Equal("メンバー入力", t.btnMember.Text)
+                          t.btnMember.PerformClick()
+                      End Sub)
+        Ui.Expect(Of member_set)(Sub(m)
+                                     Assert.Equal("青葉クラブ", m.txtTeamName.Text)
+                                     AddMember(m.grdTeamMemberList, "山田", 0, 20, True, 2)
+                                     AddMember(m.grdTeamMemberList, "佐藤", 1, 19, True, 1)
+                                     AddMember(m.grdTeamMemberList, "鈴木", 0, 18, False, -1)
+                                     m.OK_Button.PerformClick()
+                                 End Sub)
+        Ui.Answer("確認", DialogResult.OK)
+        Ui.Run(Sub() Menu.btnTeam.PerformClick())
+        Assert.Equal({"1,7,0,山田,0,20,2,1,2", "1,7,1,佐藤,1,19,2,1,1", "1,7,2,鈴木,0,18,2,0,-1"},
+                     Query("SELECT bumon_no, team_id, seq, name, sex, age, gakunen, player_flg, kukan_no FROM チーム詳細テーブル ORDER BY seq"))
+    End Sub
+
+    <Fact>
+    Public Sub MemberSetRefusesMissingNameBadAgeRunnerWithoutLegAndSharedLeg()
+        Team()
+        Start()
+        Register()
+        ExpectTeamSet(Sub(t) t.btnMember.PerformClick())
+        Ui.Expect(Of member_set)(Sub(m)
+                                     Dim g As DataGridView = m.grdTeamMemberList
+                                     AddMember(g, Nothing, 0, 20, False, -1)
+                                     m.OK_Button.PerformClick()
+                                     g(0, 0).Value = "山田"
+                                     g(2, 0).Value = "二十"
+                                     m.OK_Button.PerformClick()
+                                     g(2, 0).Value = 20
+                                     g(4, 0).Value = True
+                                     m.OK_Button.PerformClick()
+                                     g(5, 0).Value = 1
+                                     AddMember(g, "佐藤", 1, 19, True, 1)
+                                     m.OK_Button.PerformClick()
+                                     m.Close()
+                                 End Sub)
+        Ui.Answer("注意", DialogResult.OK)
+        Ui.Answer("注意", DialogResult.OK)
+        Ui.Answer("注意", DialogResult.OK)
+        Ui.Answer("注意", DialogResult.OK)
+        Ui.Run(Sub() Menu.btnTeam.PerformClick())
+        Assert.Equal({"注意: 氏名が入力されていません。", "注意: 年齢を数値に直してください。",
+                      "注意: 区間が設定されていません。", "注意: 区間が重複しています。"},
+                     Ui.Messages.GetRange(0, 4))
+        Assert.Equal({"0"}, Query("SELECT COUNT(*) FROM チーム詳細テーブル"))
+    End Sub
+
+    <Fact>
+    Public Sub RegularChgMovesRunnersBetweenLegsAfterRefusingADuplicate()
+        Team()
+        Sql("INSERT INTO チーム詳細テーブル VALUES (1, 10, 1, 7, 0, '山田', 0, 20, 2, 1, 1, ' ')",
+            "INSERT INTO チーム詳細テーブル VALUES (1, 10, 1, 7, 1, '佐藤', 0, 20, 2, 1, 2, ' ')",
+            "INSERT INTO チーム詳細テーブル VALUES (1, 10, 1, 7, 2, '鈴木', 0, 20, 2, 1, 3, ' ')",
+            "INSERT INTO チーム詳細テーブル VALUES (1, 10, 1, 7, 3, '田中', 0, 20, 2, 0, -1, ' ')")
+        Start()
+        Register()
+        ExpectTeamSet(Sub(t)
+                          Assert.Equal("選手変更", t.btnMember.Text)
+                          t.btnMember.PerformClick()
+                      End Sub)
+        Dim legs As String = Nothing
+        Ui.Expect(Of Regular_Chg)(Sub(r)
+                                      Dim g As DataGridView = r.grdKukanList
+                                      legs = String.Join(" ", Enumerable.Range(0, g.Rows.Count).Select(Function(i) g(0, i).Value & ":" & g(3, i).Value))
+                                      g(3, 0).Value = 1
+                                      r.OK_Button.PerformClick()
+                                      g(3, 1).Value = 0
+                                      g(3, 2).Value = 3
+                                      r.OK_Button.PerformClick()
+                                  End Sub)
+        Ui.Answer("注意", DialogResult.OK)
+        Ui.Answer("確認", DialogResult.OK)
+        Ui.Run(Sub() Menu.btnSensyu.PerformClick())
+        Assert.Equal("1:0 2:1 3:2", legs)
+        Assert.Equal("注意: 選手が重複しています。", Ui.Messages(0))
+        Assert.Equal({"0,1,2", "1,1,1", "2,0,-1", "3,1,3"},
+                     Query("SELECT seq, player_flg, kukan_no FROM チーム詳細テーブル ORDER BY seq"))
+    End Sub
+
+    ''' <summary>Queues kekka_select → 記録入力 → kekka_set, where act runs before both are closed.</summary>
+    Private Sub ExpectKekkaSet(act As Action(Of kekka_set))
+        Ui.Expect(Of kekka_select)(Sub(s)
+                                       s.btnKiroku.PerformClick()
+                                       s.Cancel_Button.PerformClick()
+                                   End Sub)
+        Ui.Expect(Of kekka_set)(Sub(k)
+                                    act(k)
+                                    k.Cancel_Button.PerformClick()
+                                End Sub)
+    End Sub
+
+    ''' <summary>Queues starttime_edit with these digits typed and OK pressed.</summary>
+    Private Sub ExpectStartTime(digits As String)
+        Ui.Expect(Of starttime_edit)(Sub(s)
+                                         s.txtStartSwTime.Text = digits
+                                         s.OK_Button.PerformClick()
+                                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StartTimesAreSavedAsDayFractionsAndShownInKekkaSet()
+        Editions()
+        Start()
+        Register()
+        Dim shown As String = Nothing
+        ExpectKekkaSet(Sub(k)
+                           k.btnSettei.PerformClick()
+                           k.btnSettei2.PerformClick()
+                           shown = k.txtStartSWTime.Text & "/" & k.txtTaikaiStartTime.Text
+                       End Sub)
+        ExpectStartTime("90000")
+        Ui.Answer("確認", DialogResult.OK)
+        ExpectStartTime("103000")
+        Ui.Answer("確認", DialogResult.OK)
+        Ui.Run(Sub() Menu.btnKiroku.PerformClick())
+        Assert.Equal("09時00分00秒/10時30分00秒", shown)
+        Assert.Equal({"確認: 登録して宜しいですか。", "確認: 登録して宜しいですか。"}, Ui.Messages)
+        Assert.Equal({"0.375,0.4375"},
+                     Query("SELECT start_sw_time, start_taikai_time FROM 大会テーブル WHERE taikai_id = 1"))
+    End Sub
+
+    <Fact>
+    Public Sub StartTimeOutOfRangeIsRefused()
+        Editions()
+        Start()
+        Register()
+        ExpectKekkaSet(Sub(k) k.btnSettei.PerformClick())
+        Ui.Expect(Of starttime_edit)(Sub(s)
+                                         s.txtStartSwTime.Text = "127500"
+                                         s.OK_Button.PerformClick()
+                                         Assert.Equal("", s.txtStartSwTime.Text)
+                                         s.Close()
+                                     End Sub)
+        Ui.Answer("注意", DialogResult.OK)
+        Ui.Run(Sub() Menu.btnKiroku.PerformClick())
+        Assert.Equal("注意: 時刻を入力してください。。", Ui.Messages(0))
+        Assert.Equal({"0,0"}, Query("SELECT start_sw_time, start_taikai_time FROM 大会テーブル WHERE taikai_id = 1"))
+    End Sub
+End Class
