@@ -186,6 +186,7 @@ Public Class team_set
             g_DispLine = grdTeamList.CurrentRow.Index
         End If
         team_edit.ShowDialog()
+        team_set_Activated(sender, e)
     End Sub
 
     Private Sub btnChg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnChg.Click
@@ -196,6 +197,7 @@ Public Class team_set
             g_DispLine = grdTeamList.CurrentRow.Index
         End If
         team_edit.ShowDialog()
+        team_set_Activated(sender, e)
     End Sub
 
     Private Sub btnDel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDel.Click
@@ -247,5 +249,6 @@ Public Class team_set
         Else
             Regular_Chg.ShowDialog()
         End If
+        team_set_Activated(sender, e)
     End Sub
 End Class
