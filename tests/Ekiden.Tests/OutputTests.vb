@@ -54,6 +54,7 @@ Public Class OutputTests
                                        files("Result") = Csv("Result.csv")
                                        File.Delete("Result.csv")
                                        f.btnNyusyou.PerformClick()
+                                       f.btnNyusyou.PerformClick()
                                        f.Cancel_Button.PerformClick()
                                    End Sub)
         Ui.Expect(Of dlg_bunyusyo)(Sub(f)
@@ -61,6 +62,7 @@ Public Class OutputTests
                                        f.OK_Button.PerformClick()
                                    End Sub)
         Ui.Expect(Of dlg_bunyusyo)(Sub(f) f.Cancel_Button.PerformClick())
+        Ui.Expect(Of dlg_bunyusyo)(Sub(f) f.OK_Button.PerformClick())
         Ui.Run(Sub() Menu.btnKekka.PerformClick())
 
         Assert.Equal("TITLE"",""市民駅伝"",""10"",""部門別成績一覧" & vbLf &
@@ -151,7 +153,7 @@ Public Class OutputTests
             "DETAIL"",""2"",""D"",""D2"",""0:17:00" & vbLf &
             "DETAIL"",""3"",""C"",""C3"",""0:18:00" & vbLf &
             "END" & vbLf, files("Result"))
-        Assert.False(File.Exists("Result.csv"), "Cancel wrote Result.csv")
+        Assert.False(File.Exists("Result.csv"), "Cancel or a blank number wrote Result.csv")
         Dim check As String() = Csv("Check_List.csv").Split(vbLf)
         Assert.Equal({"TITLE"",""市民駅伝"",""10"",""入力記録確認表", "DETAIL"",""3"",""1"",""102"",""0:15:30"}, check.Take(2))
         Assert.Equal({"DETAIL"",""3"",""3"",""201"",""0:52:00", "END", ""}, check.Skip(11))
