@@ -88,8 +88,8 @@ Public Module Ui
             WaitingSince = DateTime.Now
         End If
         ' A step acts once its window is active, as a user does (so its Activated handlers have run), or
-        ' after a second where the window manager does not activate it.
-        Dim ready As Boolean = top Is Form.ActiveForm OrElse DateTime.Now - WaitingSince > TimeSpan.FromSeconds(1)
+        ' after a few seconds where the window manager does not activate it.
+        Dim ready As Boolean = top Is Form.ActiveForm OrElse DateTime.Now - WaitingSince > TimeSpan.FromSeconds(3)
         If Steps.Count > 0 AndAlso ready AndAlso Steps.Peek().Key(top) Then
             Dim act As Action(Of Form) = Steps.Dequeue().Value
             ' Runs after this tick returns, so that the timer goes on ticking for the dialogs the step opens.
