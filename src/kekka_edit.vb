@@ -358,39 +358,12 @@ Public Class kekka_edit
         dicPoint.Clear()
         strIniData.Clear()
 
-        'チーム情報の取得（ゼッケン → 部門）
-        strMsg = "チーム情報の取得失敗"
-        strSQL = "SELECT number, bumon_no FROM チームテーブル WHERE taikai_id = ? AND kaisu = ?;"
-        dtTable = FP_GetDataAdapter(strSQL, "チーム情報", strMsg, intTaikaiID, intKaisu)
-        If strMsg <> "" Then
-            MessageBox.Show(strMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+        'ゼッケン → 部門、部門 → 区間
+        If Not LoadMap("SELECT number, bumon_no FROM チームテーブル WHERE taikai_id = ? AND kaisu = ?;", "チーム情報の取得失敗", dicTeam) OrElse _
+           Not LoadMap("SELECT bumon_no, kukan_id FROM 部門テーブル WHERE taikai_id = ? AND kaisu = ?;", "部門情報の取得失敗", dicBumon) Then
             Me.Close()
             Exit Sub
         End If
-        For i = 0 To dtTable.Rows.Count - 1
-            If Not IsDBNull(dtTable.Rows(i).Item(0)) AndAlso Not IsDBNull(dtTable.Rows(i).Item(1)) Then
-                If Not dicTeam.ContainsKey(CInt(dtTable.Rows(i).Item(0))) Then
-                    dicTeam.Add(CInt(dtTable.Rows(i).Item(0)), CInt(dtTable.Rows(i).Item(1)))
-                End If
-            End If
-        Next
-
-        '部門情報の取得（部門 → 区間）
-        strMsg = "部門情報の取得失敗"
-        strSQL = "SELECT bumon_no, kukan_id FROM 部門テーブル WHERE taikai_id = ? AND kaisu = ?;"
-        dtTable = FP_GetDataAdapter(strSQL, "部門情報", strMsg, intTaikaiID, intKaisu)
-        If strMsg <> "" Then
-            MessageBox.Show(strMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
-            Me.Close()
-            Exit Sub
-        End If
-        For i = 0 To dtTable.Rows.Count - 1
-            If Not IsDBNull(dtTable.Rows(i).Item(0)) AndAlso Not IsDBNull(dtTable.Rows(i).Item(1)) Then
-                If Not dicBumon.ContainsKey(CInt(dtTable.Rows(i).Item(0))) Then
-                    dicBumon.Add(CInt(dtTable.Rows(i).Item(0)), CInt(dtTable.Rows(i).Item(1)))
-                End If
-            End If
-        Next
 
         '選択された中継区ごとに登録済み情報を表示
         For k = 0 To kekka_set.grdSelectList.Rows.Count - 1
@@ -447,6 +420,24 @@ Public Class kekka_edit
         strIniData = GetEditData()
 
     End Sub
+
+    '****************************************
+    '　処理概要：大会・回数の2列の結果を辞書（1列目 → 2列目）にする。失敗時はエラーを表示して False
+    '****************************************
+    Private Function LoadMap(ByVal strSQL As String, ByVal strMsg As String, ByVal dic As Dictionary(Of Integer, Integer)) As Boolean
+        Dim dtTable As DataTable = FP_GetDataAdapter(strSQL, "wkMAP", strMsg, intTaikaiID, intKaisu)
+
+        If strMsg <> "" Then
+            MessageBox.Show(strMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
+        End If
+        For Each row As DataRow In dtTable.Rows
+            If Not IsDBNull(row(0)) AndAlso Not IsDBNull(row(1)) AndAlso Not dic.ContainsKey(CInt(row(0))) Then
+                dic.Add(CInt(row(0)), CInt(row(1)))
+            End If
+        Next
+        Return True
+    End Function
 
     '****************************************
     '　処理概要：セル編集終了時、記録を整形し中継区を表示
