@@ -5,8 +5,9 @@
 # there) and no parallel runs. Ends with a line "N passed, N failed".
 set -euo pipefail
 cd "$(dirname "$0")/.."
-if ! command -v mono >/dev/null || ! command -v Xvfb >/dev/null || ! command -v openbox >/dev/null; then
-  apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb openbox >/dev/null
+if ! command -v mono >/dev/null || ! command -v Xvfb >/dev/null || ! command -v openbox >/dev/null ||
+   ! dpkg -s fonts-ipafont-gothic >/dev/null 2>&1; then
+  apt-get update -qq && DEBIAN_FRONTEND=noninteractive apt-get install -y -qq mono-complete xvfb openbox fonts-ipafont-gothic >/dev/null
 fi
 dotnet build tests/Ekiden.Tests -nologo -v q
 if [ -z "${DISPLAY:-}" ]; then
