@@ -501,8 +501,9 @@ Public Class kekka_edit
 
     Private Sub txtKuriageTime_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtKuriageTime.Leave
 
-        '数字書式の編集（範囲外は空欄）
-        txtKuriageTime.Text = FormatTime(txtKuriageTime.Text)
+        '数字書式の編集（範囲外はそのまま残し、OK で繰上時刻の入力を求める）
+        Dim strTime As String = FormatTime(txtKuriageTime.Text)
+        If strTime <> "" Then txtKuriageTime.Text = strTime
 
         'カーソルを末尾へシフト
         txtKuriageTime.SelectionStart = txtKuriageTime.TextLength

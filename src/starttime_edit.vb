@@ -56,9 +56,9 @@ End Sub
         Dim strMsg As String          'エラーメッセージ
         Dim strSQL As String
 
-        '数字書式の編集
+        '数字書式の編集（Leave で範囲外として空にされた欄は空のまま）
         strTime = ""
-        Format_NumTextBox(txtStartSwTime.Text, strTime)
+        If txtStartSwTime.Text <> "" Then Format_NumTextBox(txtStartSwTime.Text, strTime)
 
         '編集値を表示
         txtStartSwTime.Text = strTime
@@ -75,8 +75,8 @@ End Sub
             txtStartSwTime.Text = ""
         End If
 
-        ' Reformatting turns empty input into 00時00分00秒, so the box is empty here only when hours,
-        ' minutes or seconds were out of range.
+        ' The box is empty here when hours, minutes or seconds were out of range, whether Leave or the
+        ' reformatting above emptied it, or when nothing was entered.
         If txtStartSwTime.Text = "" Then
             MessageBox.Show("時刻を入力してください。。", "注意", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub

@@ -164,11 +164,14 @@ Public Class MemberTests
         Editions()
         Start()
         Register()
-        ExpectKekkaSet(Sub(k) k.btnSettei.PerformClick())
+        ExpectKekkaSet(Sub(k) k.btnSettei2.PerformClick())
         Ui.Expect(Of starttime_edit)(Sub(s)
-                                         s.txtStartSwTime.Text = "127500"
-                                         s.OK_Button.PerformClick()
+                                         s.txtStartSwTime.Focus()
+                                         s.txtStartSwTime.Text = "096100"
+                                         ' Focus moves to OK as a click on it moves it, and the box's Leave runs.
+                                         s.OK_Button.Focus()
                                          Assert.Equal("", s.txtStartSwTime.Text)
+                                         s.OK_Button.PerformClick()
                                          s.Close()
                                      End Sub)
         Ui.Answer("注意", DialogResult.OK)

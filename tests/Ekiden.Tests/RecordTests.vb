@@ -58,9 +58,19 @@ Public Class RecordTests
                        f.grdKekkaList.Rows.Clear()
                        f.Cancel_Button.PerformClick()
                    End Sub, "注意", "注意", "注意")
-        Assert.Equal({"注意: ゼッケンが登録されていません。", "注意: ゼッケンが重複しています。", "注意: 記録を入力してください。"},
+        ' An out-of-range early start time (9:61:00) is refused when the box is left for OK, with no runner listed.
+        Open(2, 2, Sub(f)
+                       f.txtKuriageTime.Focus()
+                       f.txtKuriageTime.Text = "096100"
+                       f.OK_Button.Focus()
+                       f.OK_Button.PerformClick()
+                       f.Cancel_Button.PerformClick()
+                   End Sub, "注意")
+        Assert.Equal({"注意: ゼッケンが登録されていません。", "注意: ゼッケンが重複しています。", "注意: 記録を入力してください。",
+                      "注意: 繰上時刻を入力してください。"},
                      Ui.Messages.Where(Function(m) m.StartsWith("注意")))
         Assert.Empty(Query("SELECT * FROM 結果テーブル"))
+        Assert.Empty(Query("SELECT * FROM 繰上テーブル"))
     End Sub
 
     ''' <summary>Edition 1/10 with one division on course 1, three teams with bibs 101-103, the key registered.</summary>
