@@ -216,6 +216,7 @@ Public Class Regular_Chg
         ' The designer's member column is replaced at the same position, so the member combo stays
         ' at index 3. The other code reads .Item(3, ...) there. ValueMember "val" makes each cell
         ' value a member seq.
+        BindComboColumns(grdKukanList)
         Dim combo As New DataGridViewComboBoxColumn()
         combo.DataPropertyName = "member_list"
 
@@ -352,9 +353,9 @@ Public Class Regular_Chg
         With dgv
             ''カレントセルがDataGridViewComboBoxCellならドロップダウン表示にする
             If .Columns(e.ColumnIndex).Name = "member_list" AndAlso TypeOf .Columns(e.ColumnIndex) Is DataGridViewComboBoxColumn Then
-                ' F4 opens the combo's drop-down as soon as the member cell is entered. Without
+                ' The combo's drop-down opens as soon as the member cell is entered. Without
                 ' it, opening the list takes an extra click.
-                SendKeys.Send("{F4}")
+                DropDownComboCell(dgv)
             End If
         End With
     End Sub

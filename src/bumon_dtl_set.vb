@@ -258,6 +258,7 @@ Public Class bumon_dtl_set
         Next
 
         ' 初期化
+        BindComboColumns(grdBumonList)
         clm = New DataGridViewComboBoxColumn
         ' 区間情報の設定
         clm.DataPropertyName = "kukan"       ' クエリー内のフィードに一致しないといけません。
@@ -328,9 +329,9 @@ Public Class bumon_dtl_set
         ' 選択されたセルが、区間数のセルであればドロップダウンを表示する
         If gridData.Columns(e.ColumnIndex).Name = "kukan" Then
             If TypeOf gridData.Columns(e.ColumnIndex) Is DataGridViewComboBoxColumn Then
-                ' F4 opens the drop-down of the entered combo cell, so one click shows the
+                ' The entered combo cell is edited with its drop-down open, so one click shows the
                 ' choices.
-                SendKeys.Send("{F4}")
+                DropDownComboCell(gridData)
             End If
         End If
     End Sub

@@ -284,6 +284,7 @@ Public Class member_set
             dtWK.Rows.Add(dataTable.Rows(I1)(0), dataTable.Rows(I1)(0).ToString)
             I1 = I1 + 1
         Loop
+        BindComboColumns(grdTeamMemberList)
         Dim cbc As New DataGridViewComboBoxColumn()
         cbc.DataPropertyName = "kukan"
         cbc.DataSource = dtWK                '値をセットします
@@ -296,9 +297,9 @@ Public Class member_set
         grdTeamMemberList.Columns.Remove("kukan")
         cbc.Name = "kukan"
         cbc.HeaderText = "区間"
-        ' The leg column starts read-only; CellValueChanged opens or locks each row's leg cell as
-        ' the runner box changes.
-        grdTeamMemberList.Columns(5).ReadOnly = True
+        ' A leg is chosen only for a runner: CellValueChanged opens or locks each row's leg cell as
+        ' the runner box changes, and CellBeginEdit keeps a new row's leg closed until its box is
+        ' ticked. (Under Mono a cell of a read-only column stays read-only whatever the cell says.)
         ' CellValueChanged acts only when this column's ValueType is Boolean.
         grdTeamMemberList.Columns(4).ValueType = GetType(Boolean)
         '性別テーブルを設定する
@@ -364,8 +365,8 @@ Public Class member_set
         '編集可否チェック
         If dgv.Columns(e.ColumnIndex).Name = "sex" Or dgv.Columns(e.ColumnIndex).Name = "kukan" Then
             If TypeOf dgv.Columns(e.ColumnIndex) Is DataGridViewComboBoxColumn Then
-                ' F4 drops the combo list open as soon as a sex or leg cell is entered.
-                SendKeys.Send("{F4}")
+                ' The combo list drops open as soon as a sex or leg cell is entered.
+                DropDownComboCell(dgv)
             End If
         End If
     End Sub
@@ -387,6 +388,11 @@ Public Class member_set
             End If
         End If
     End Sub
+    Private Sub grdTeamMemberList_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles grdTeamMemberList.CellBeginEdit
+        ' The leg of a row whose runner box is not ticked is not edited.
+        e.Cancel = (e.ColumnIndex = 5 AndAlso grdTeamMemberList.Item(4, e.RowIndex).Value = 0)
+    End Sub
+
     Private Sub grdTeamMemberList_CurrentCellDirtyStateChanged( _
     ByVal sender As Object, _
     ByVal e As System.EventArgs) _

@@ -20,15 +20,15 @@ Public Class MemberTests
                                End Sub)
     End Sub
 
-    ''' <summary>Adds a member row to member_set's grid as a user fills it in.</summary>
-    Private Sub AddMember(grid As DataGridView, name As String, sex As Integer, age As Object, runner As Boolean, leg As Integer)
+    ''' <summary>Adds a member row to member_set's grid as a user fills it in, sex and leg chosen as shown.</summary>
+    Private Sub AddMember(grid As DataGridView, name As String, sex As String, age As Object, runner As Boolean, leg As String)
         Dim r As Integer = grid.Rows.Add()
         grid(0, r).Value = name
-        grid(1, r).Value = sex
+        DivisionTests.Choose(grid, 1, r, sex)
         grid(2, r).Value = age
         grid(3, r).Value = 2
         grid(4, r).Value = runner
-        If runner Then grid(5, r).Value = leg
+        If runner Then DivisionTests.Choose(grid, 5, r, leg)
     End Sub
 
     <Fact>
@@ -36,21 +36,32 @@ Public Class MemberTests
         Team()
         Start()
         Register()
+        Dim count As Object = Nothing
+        Dim shown As String = Nothing
         ExpectTeamSet(Sub(t)
                           Assert.Equal("メンバー入力", t.btnMember.Text)
+                          t.btnMember.PerformClick()
+                          count = t.grdTeamList(7, 0).Value
                           t.btnMember.PerformClick()
                       End Sub)
         Ui.Expect(Of member_set)(Sub(m)
                                      Assert.Equal("青葉クラブ", m.txtTeamName.Text)
-                                     AddMember(m.grdTeamMemberList, "山田", 0, 20, True, 2)
-                                     AddMember(m.grdTeamMemberList, "佐藤", 1, 19, True, 1)
-                                     AddMember(m.grdTeamMemberList, "鈴木", 0, 18, False, -1)
+                                     AddMember(m.grdTeamMemberList, "山田", "男", 20, True, "2")
+                                     AddMember(m.grdTeamMemberList, "佐藤", "女", 19, True, "1")
+                                     AddMember(m.grdTeamMemberList, "鈴木", "男", 18, False, Nothing)
                                      m.OK_Button.PerformClick()
                                  End Sub)
         Ui.Answer("確認", DialogResult.OK)
+        Ui.Expect(Of member_set)(Sub(m)
+                                     Dim g As DataGridView = m.grdTeamMemberList
+                                     shown = String.Join(" ", Enumerable.Range(0, g.Rows.Count - 1).Select(Function(i) g(1, i).FormattedValue & "/" & g(5, i).FormattedValue))
+                                     m.Cancel_Button.PerformClick()
+                                 End Sub)
         Ui.Run(Sub() Menu.btnTeam.PerformClick())
         Assert.Equal({"1,7,0,山田,0,20,2,1,2", "1,7,1,佐藤,1,19,2,1,1", "1,7,2,鈴木,0,18,2,0,-1"},
                      Query("SELECT bumon_no, team_id, seq, name, sex, age, gakunen, player_flg, kukan_no FROM チーム詳細テーブル ORDER BY seq"))
+        Assert.Equal("3", Convert.ToString(count))
+        Assert.Equal("男/2 女/1 男/ ", shown)
     End Sub
 
     <Fact>
@@ -61,7 +72,7 @@ Public Class MemberTests
         ExpectTeamSet(Sub(t) t.btnMember.PerformClick())
         Ui.Expect(Of member_set)(Sub(m)
                                      Dim g As DataGridView = m.grdTeamMemberList
-                                     AddMember(g, Nothing, 0, 20, False, -1)
+                                     AddMember(g, Nothing, "男", 20, False, Nothing)
                                      m.OK_Button.PerformClick()
                                      g(0, 0).Value = "山田"
                                      g(2, 0).Value = "二十"
@@ -69,8 +80,8 @@ Public Class MemberTests
                                      g(2, 0).Value = 20
                                      g(4, 0).Value = True
                                      m.OK_Button.PerformClick()
-                                     g(5, 0).Value = 1
-                                     AddMember(g, "佐藤", 1, 19, True, 1)
+                                     DivisionTests.Choose(g, 5, 0, "1")
+                                     AddMember(g, "佐藤", "女", 19, True, "1")
                                      m.OK_Button.PerformClick()
                                      m.Close()
                                  End Sub)
@@ -101,17 +112,17 @@ Public Class MemberTests
         Dim legs As String = Nothing
         Ui.Expect(Of Regular_Chg)(Sub(r)
                                       Dim g As DataGridView = r.grdKukanList
-                                      legs = String.Join(" ", Enumerable.Range(0, g.Rows.Count).Select(Function(i) g(0, i).Value & ":" & g(3, i).Value))
-                                      g(3, 0).Value = 1
+                                      legs = String.Join(" ", Enumerable.Range(0, g.Rows.Count).Select(Function(i) g(0, i).Value & ":" & g(3, i).FormattedValue))
+                                      DivisionTests.Choose(g, 3, 0, "佐藤")
                                       r.OK_Button.PerformClick()
-                                      g(3, 1).Value = 0
-                                      g(3, 2).Value = 3
+                                      DivisionTests.Choose(g, 3, 1, "山田")
+                                      DivisionTests.Choose(g, 3, 2, "田中")
                                       r.OK_Button.PerformClick()
                                   End Sub)
         Ui.Answer("注意", DialogResult.OK)
         Ui.Answer("確認", DialogResult.OK)
         Ui.Run(Sub() Menu.btnSensyu.PerformClick())
-        Assert.Equal("1:0 2:1 3:2", legs)
+        Assert.Equal("1:山田 2:佐藤 3:鈴木", legs)
         Assert.Equal("注意: 選手が重複しています。", Ui.Messages(0))
         Assert.Equal({"0,1,2", "1,1,1", "2,0,-1", "3,1,3"},
                      Query("SELECT seq, player_flg, kukan_no FROM チーム詳細テーブル ORDER BY seq"))

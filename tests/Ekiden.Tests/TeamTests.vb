@@ -7,6 +7,7 @@ Public Class DivisionTests
     <Fact>
     Public Sub SavesTheDivisionsOfTheGridAndListsThemAgain()
         Editions()
+        Sql("INSERT INTO 区間テーブル VALUES (1, 10, 2, 5)")
         Start()
         Ui.Expect(Of bumon_dtl_set)(Sub(f)
                                         Assert.False(f.OK_Button.Enabled, "OK without the product key")
@@ -17,8 +18,10 @@ Public Class DivisionTests
 
         Ui.Expect(Of bumon_dtl_set)(Sub(f)
                                         Assert.True(f.OK_Button.Enabled)
-                                        f.grdBumonList.Rows.Add(2, "中学", 1)
-                                        f.grdBumonList.Rows.Add(1, "一般", 1)
+                                        f.grdBumonList.Rows.Add(2, "中学")
+                                        f.grdBumonList.Rows.Add(1, "一般")
+                                        Choose(f.grdBumonList, 2, 0, "3")
+                                        Choose(f.grdBumonList, 2, 1, "3")
                                         f.OK_Button.PerformClick()
                                     End Sub)
         Ui.Answer("確認", DialogResult.OK)
@@ -26,16 +29,32 @@ Public Class DivisionTests
         Assert.Equal({"1,10,1,一般,1", "1,10,2,中学,1"},
                      Query("SELECT taikai_id, kaisu, bumon_no, bumon_name, kukan_id FROM 部門テーブル ORDER BY bumon_no"))
 
+        ' The course column shows each course's number of points (kukan_su) and keeps its kukan_id.
         Dim listed As New List(Of String)
         Ui.Expect(Of bumon_dtl_set)(Sub(f)
-                                        For i As Integer = 0 To f.grdBumonList.Rows.Count - 2
-                                            listed.Add(Cells(f.grdBumonList, i, 0, 2))
-                                        Next
+                                        listed.AddRange(ShownDivisions(f.grdBumonList))
+                                        Choose(f.grdBumonList, 2, 1, "5")
+                                        f.OK_Button.PerformClick()
+                                    End Sub)
+        Ui.Answer("確認", DialogResult.OK)
+        Ui.Run(Sub() Menu.btnBumon.PerformClick())
+        Ui.Expect(Of bumon_dtl_set)(Sub(f)
+                                        listed.AddRange(ShownDivisions(f.grdBumonList))
                                         f.Cancel_Button.PerformClick()
                                     End Sub)
         Ui.Run(Sub() Menu.btnBumon.PerformClick())
-        Assert.Equal({"1|一般|1", "2|中学|1"}, listed)
+        Assert.Equal({"1|一般|1|3", "2|中学|1|3", "1|一般|1|3", "2|中学|2|5"}, listed)
+        Assert.Equal({"1,1", "2,2"}, Query("SELECT bumon_no, kukan_id FROM 部門テーブル ORDER BY bumon_no"))
     End Sub
+
+    ''' <summary>Each filled row of 部門設定's grid: number, name, kukan_id and the course's shown number of points.</summary>
+    Private Shared Function ShownDivisions(grid As DataGridView) As List(Of String)
+        Dim rows As New List(Of String)
+        For i As Integer = 0 To grid.Rows.Count - 2
+            rows.Add(Cells(grid, i, 0, 2) & "|" & Convert.ToString(grid(2, i).FormattedValue))
+        Next
+        Return rows
+    End Function
 
     <Fact>
     Public Sub RefusesAMissingNonNumericOrDuplicateNumberAndWritesNothing()
@@ -45,7 +64,8 @@ Public Class DivisionTests
         Register()
         Ui.Expect(Of bumon_dtl_set)(Sub(f)
                                         Dim grid As DataGridView = f.grdBumonList
-                                        grid.Rows.Add(Nothing, "中学", 1)
+                                        grid.Rows.Add(Nothing, "中学")
+                                        Choose(grid, 2, 1, "3")
                                         f.OK_Button.PerformClick()
                                         grid(0, 1).Value = "二"
                                         f.OK_Button.PerformClick()
@@ -62,6 +82,19 @@ Public Class DivisionTests
         Assert.Equal({"注意: 部門№が入力されていません。", "注意: 部門№を数値に直してください。", "注意: 部門№が重複しています。"},
                      Ui.Messages.FindAll(Function(m) m.StartsWith("注意")))
         Assert.Equal({"1,一般,1"}, Query("SELECT bumon_no, bumon_name, kukan_id FROM 部門テーブル"))
+    End Sub
+
+    ''' <summary>
+    ''' Chooses the entry shown as text in a combo cell as a user does: the cell is made current and edited,
+    ''' the entry is picked in the grid's editing combo, and the edit is ended.
+    ''' </summary>
+    Friend Shared Sub Choose(grid As DataGridView, column As Integer, row As Integer, shown As String)
+        grid.CurrentCell = grid(column, row)
+        grid.BeginEdit(False)
+        Assert.True(grid.IsCurrentCellInEditMode, "edit of combo cell " & column & "," & row)
+        Dim combo As ComboBox = DirectCast(grid.EditingControl, ComboBox)
+        combo.SelectedIndex = combo.FindStringExact(shown)
+        Assert.True(grid.EndEdit(), "end of edit of combo cell " & column & "," & row)
     End Sub
 
     ''' <summary>Cells first..last of a grid row, joined with "|".</summary>
