@@ -213,10 +213,10 @@ Public Class Regular_Chg
             Loop
         End If
 
+        BindComboColumns(grdKukanList)
         ' The designer's member column is replaced at the same position, so the member combo stays
         ' at index 3. The other code reads .Item(3, ...) there. ValueMember "val" makes each cell
         ' value a member seq.
-        BindComboColumns(grdKukanList)
         Dim combo As New DataGridViewComboBoxColumn()
         combo.DataPropertyName = "member_list"
 
