@@ -13,6 +13,7 @@ Public Module Ui
     Private Failure As String
     Private Waiting As Form
     Private WaitingSince As DateTime
+    Private ActiveAtLastTick As Form
     ''' <summary>Every message box shown, as "caption: text".</summary>
     Public ReadOnly Messages As New List(Of String)
 
@@ -87,9 +88,12 @@ Public Module Ui
             Waiting = top
             WaitingSince = DateTime.Now
         End If
-        ' A step acts once its window is active, as a user does (so its Activated handlers have run), or
-        ' after a few seconds where the window manager does not activate it.
-        Dim ready As Boolean = top Is Form.ActiveForm OrElse DateTime.Now - WaitingSince > TimeSpan.FromSeconds(3)
+        ' A step acts once its window is active, as a user does, or after a few seconds where the window
+        ' manager does not activate it. Mono's ActiveForm follows the window manager before the form's
+        ' Activated handlers have run, so the window must have been active at the tick before as well.
+        Dim active As Boolean = top Is Form.ActiveForm
+        Dim ready As Boolean = (active AndAlso ActiveAtLastTick Is top) OrElse DateTime.Now - WaitingSince > TimeSpan.FromSeconds(3)
+        ActiveAtLastTick = If(active, top, Nothing)
         If Steps.Count > 0 AndAlso ready AndAlso Steps.Peek().Key(top) Then
             Dim act As Action(Of Form) = Steps.Dequeue().Value
             ' Runs after this tick returns, so that the timer goes on ticking for the dialogs the step opens.
