@@ -4,7 +4,7 @@ CREATE TABLE 区間詳細テーブル (taikai_id INT, kaisu INT, kukan_id INT, k
 CREATE TABLE 部門テーブル (taikai_id INT, kaisu INT, bumon_no INT, bumon_name TEXT, kukan_id INT);
 CREATE TABLE 学校マスタ (school_id INT, school_name TEXT, use_flag INT);
 CREATE TABLE チームテーブル (taikai_id INT, kaisu INT, team_id INT, team_name TEXT, bumon_no INT, number INT, school_id INT, daihyou TEXT, sensyukakari TEXT);
-CREATE TABLE チーム詳細テーブル (taikai_id INT, kaisu INT, bumon_no INT, team_id INT, seq INT, name TEXT, sex INT, age INT, gakunen INT, player_flg INT, kukan_no INT, insothu TEXT);
+CREATE TABLE チーム詳細テーブル (taikai_id INT, kaisu INT, bumon_no INT, team_id INT, seq INT, name TEXT, sex INT, age INT, gakunen INT, player_flg BIT, kukan_no INT, insothu TEXT);
 CREATE TABLE 結果テーブル (taikai_id INT, kaisu INT, kukan_id INT, kukan_no INT, number INT, record DOUBLE);
 CREATE TABLE 繰上テーブル (taikai_id INT, kaisu INT, kukan_id INT, kukan_no INT, kuriage_time DOUBLE);
 CREATE TABLE 繰上選手テーブル (taikai_id INT, kaisu INT, kukan_id INT, kukan_no INT, number INT);

@@ -54,14 +54,14 @@ Public Class MemberTests
         Ui.Answer("確認", DialogResult.OK)
         Ui.Expect(Of member_set)(Sub(m)
                                      Dim g As DataGridView = m.grdTeamMemberList
-                                     shown = String.Join(" ", Enumerable.Range(0, g.Rows.Count - 1).Select(Function(i) g(1, i).FormattedValue & "/" & g(5, i).FormattedValue))
+                                     shown = String.Join(" ", Enumerable.Range(0, g.Rows.Count - 1).Select(Function(i) g(1, i).FormattedValue & "/" & g(4, i).FormattedValue & "/" & g(5, i).FormattedValue))
                                      m.Cancel_Button.PerformClick()
                                  End Sub)
         Ui.Run(Sub() Menu.btnTeam.PerformClick())
-        Assert.Equal({"1,7,0,山田,0,20,2,1,2", "1,7,1,佐藤,1,19,2,1,1", "1,7,2,鈴木,0,18,2,0,-1"},
+        Assert.Equal({"1,7,0,山田,0,20,2,True,2", "1,7,1,佐藤,1,19,2,True,1", "1,7,2,鈴木,0,18,2,False,-1"},
                      Query("SELECT bumon_no, team_id, seq, name, sex, age, gakunen, player_flg, kukan_no FROM チーム詳細テーブル ORDER BY seq"))
         Assert.Equal("3", Convert.ToString(count))
-        Assert.Equal("男/2 女/1 男/ ", shown)
+        Assert.Equal("男/True/2 女/True/1 男/False/ ", shown)
     End Sub
 
     <Fact>
@@ -127,7 +127,7 @@ Public Class MemberTests
         Ui.Run(Sub() Menu.btnSensyu.PerformClick())
         Assert.Equal("1:山田 2:佐藤 3:鈴木", legs)
         Assert.Equal("注意: 選手が重複しています。", Ui.Messages(0))
-        Assert.Equal({"0,1,2", "1,1,1", "2,0,-1", "3,1,3"},
+        Assert.Equal({"0,True,2", "1,True,1", "2,False,-1", "3,True,3"},
                      Query("SELECT seq, player_flg, kukan_no FROM チーム詳細テーブル ORDER BY seq"))
     End Sub
 
