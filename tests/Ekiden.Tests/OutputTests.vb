@@ -43,14 +43,19 @@ Public Class OutputTests
         Results()
         Start()
         Dim files As New Dictionary(Of String, String)
+        Dim progressLeft As New List(Of Integer)
+        Dim report = Sub(b As Button)
+                         b.PerformClick()
+                         progressLeft.Add(Application.OpenForms.OfType(Of prgbD)().Count())
+                     End Sub
         Ui.Expect(Of kekka_output)(Sub(f)
-                                       f.btnBUList.PerformClick()
+                                       report(f.btnBUList)
                                        files("BU") = Csv("Ekiden.csv")
-                                       f.btnKukanList.PerformClick()
+                                       report(f.btnKukanList)
                                        files("Kukan") = Csv("Ekiden.csv")
-                                       f.btnMemberList.PerformClick()
-                                       f.btnNyusyou.PerformClick()
-                                       f.btnChkInput.PerformClick()
+                                       report(f.btnMemberList)
+                                       report(f.btnNyusyou)
+                                       report(f.btnChkInput)
                                        files("Result") = Csv("Result.csv")
                                        File.Delete("Result.csv")
                                        f.btnNyusyou.PerformClick()
@@ -64,6 +69,7 @@ Public Class OutputTests
         Ui.Expect(Of dlg_bunyusyo)(Sub(f) f.Cancel_Button.PerformClick())
         Ui.Expect(Of dlg_bunyusyo)(Sub(f) f.OK_Button.PerformClick())
         Ui.Run(Sub() Menu.btnKekka.PerformClick())
+        Assert.Equal({0, 0, 0, 0, 0}, progressLeft)
 
         Assert.Equal("TITLE"",""市民駅伝"",""10"",""部門別成績一覧" & vbLf &
             "HEADER"",""一般"",""2"",""3" & vbLf &
