@@ -82,7 +82,7 @@ Public Module Ui
         For Each f As Form In Application.OpenForms
             If f.Visible AndAlso f.Modal AndAlso Not Busy.Contains(f) Then top = f
         Next
-        If top Is Nothing Then Return
+        If top Is Nothing Then ActiveAtLastTick = Nothing : Return
         If top IsNot Waiting Then
             If top.GetType().Name = "MessageBoxForm" Then Messages.Add(Describe(top))
             Waiting = top
