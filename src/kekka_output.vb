@@ -812,6 +812,7 @@ Public Class kekka_output
             MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
             prgbD.Close()
             System.Windows.Forms.Cursor.Current = col
+            s.Close()
             Me.Close()
             Exit Sub
         End If
@@ -834,6 +835,8 @@ Public Class kekka_output
             If bolRet = False Then
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -852,6 +855,8 @@ Public Class kekka_output
             If bolRet = False Then
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -862,6 +867,7 @@ Public Class kekka_output
                 MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
                 Me.Close()
                 Exit Sub
             End If
@@ -930,6 +936,14 @@ Public Class kekka_output
         ' Arms one recalculation for this session; see Data_Calc.
         bLoadFlg = True
 
+        ' A report that stopped on an error closed this form with its buttons still disabled.
+        btnBUList.Enabled = True
+        btnKukanList.Enabled = True
+        btnMemberList.Enabled = True
+        btnNyusyou.Enabled = True
+        btnChkInput.Enabled = True
+        Cancel_Button.Enabled = True
+
     End Sub
 
     Private Sub btnKukanList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnKukanList.Click
@@ -982,6 +996,7 @@ Public Class kekka_output
             MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
             System.Windows.Forms.Cursor.Current = col
             prgbD.Close()
+            s.Close()
             Me.Close()
             Exit Sub
         End If
@@ -1003,6 +1018,8 @@ Public Class kekka_output
             If bolRet = False Then
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -1021,6 +1038,8 @@ Public Class kekka_output
             If bolRet = False Then
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -1031,6 +1050,7 @@ Public Class kekka_output
                 MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
                 Me.Close()
                 Exit Sub
             End If
@@ -1125,6 +1145,7 @@ Public Class kekka_output
             MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
             System.Windows.Forms.Cursor.Current = col
             prgbD.Close()
+            s.Close()
             Me.Close()
             Exit Sub
         End If
@@ -1155,6 +1176,7 @@ Public Class kekka_output
                 MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
                 Me.Close()
                 Exit Sub
             End If
@@ -1201,6 +1223,7 @@ Public Class kekka_output
                         MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         System.Windows.Forms.Cursor.Current = col
                         prgbD.Close()
+                        s.Close()
                         Me.Close()
                         Exit Sub
                     End If
@@ -1337,6 +1360,7 @@ Public Class kekka_output
             MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
             System.Windows.Forms.Cursor.Current = col
             prgbD.Close()
+            s.Close()
             Me.Close()
             Exit Sub
         End If
@@ -1356,6 +1380,8 @@ Public Class kekka_output
             If bolRet = False Then
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -1373,6 +1399,8 @@ Public Class kekka_output
             If bolRet = False Then
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -1386,6 +1414,7 @@ Public Class kekka_output
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
 
+                s.Close()
                 Me.Close()
                 Exit Sub
             End If
@@ -1395,6 +1424,7 @@ Public Class kekka_output
                 MessageBox.Show("総合優勝データの取得に失敗しました。", g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
                 Me.Close()
                 Exit Sub
             End If
@@ -1422,6 +1452,7 @@ Public Class kekka_output
             MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
             prgbD.Close()
             System.Windows.Forms.Cursor.Current = col
+            s.Close()
             Me.Close()
             Exit Sub
         End If
@@ -1441,6 +1472,8 @@ Public Class kekka_output
             If bolRet = False Then
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -1458,6 +1491,8 @@ Public Class kekka_output
             If bolRet = False Then
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -1469,6 +1504,7 @@ Public Class kekka_output
                 MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
                 Me.Close()
                 Exit Sub
             End If
@@ -1509,6 +1545,7 @@ Public Class kekka_output
             MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
             prgbD.Close()
             System.Windows.Forms.Cursor.Current = col
+            s.Close()
             Me.Close()
             Exit Sub
         End If
@@ -1528,6 +1565,8 @@ Public Class kekka_output
             If bolRet = False Then
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -1545,6 +1584,8 @@ Public Class kekka_output
             If bolRet = False Then
                 System.Windows.Forms.Cursor.Current = col
                 prgbD.Close()
+                s.Close()
+                Me.Close()
                 Exit Sub
             End If
 
@@ -1555,6 +1596,7 @@ Public Class kekka_output
                 MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                 prgbD.Close()
                 System.Windows.Forms.Cursor.Current = col
+                s.Close()
                 Me.Close()
                 Exit Sub
             End If
@@ -1572,6 +1614,7 @@ Public Class kekka_output
                     MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     System.Windows.Forms.Cursor.Current = col
                     prgbD.Close()
+                    s.Close()
                     Me.Close()
                     Exit Sub
                 End If
@@ -1580,6 +1623,7 @@ Public Class kekka_output
                     MessageBox.Show("区間賞データの取得に失敗しました。", g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                     System.Windows.Forms.Cursor.Current = col
                     prgbD.Close()
+                    s.Close()
                     Me.Close()
                     Exit Sub
                 End If
@@ -1593,6 +1637,7 @@ Public Class kekka_output
                         MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         System.Windows.Forms.Cursor.Current = col
                         prgbD.Close()
+                        s.Close()
                         Me.Close()
                         Exit Sub
                     End If
@@ -1600,16 +1645,18 @@ Public Class kekka_output
                         MessageBox.Show("区間賞データの取得に失敗しました。", g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
                         System.Windows.Forms.Cursor.Current = col
                         prgbD.Close()
+                        s.Close()
                         Me.Close()
                         Exit Sub
                     End If
 
-                    ' KUKAN is written once, with the point count of the first division only.
-                    If i = 0 And j = 0 Then
+                    ' KUKAN is written once, with the point count of the first division only, and
+                    ' BMN once per division, however many teams tie at its first point.
+                    If i = 0 And j = 0 And l = 0 Then
                         strTemp2 = "KUKAN"",""" & myTable02.Rows.Count
                         s.WriteLine(strTemp2)
                     End If
-                    If j = 0 Then
+                    If j = 0 And l = 0 Then
                         strTemp2 = "BMN"",""" & strTemp
                         s.WriteLine(strTemp2)
                     End If
@@ -1700,6 +1747,7 @@ Public Class kekka_output
             MessageBox.Show(strErrMsg, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
             System.Windows.Forms.Cursor.Current = col
             prgbD.Close()
+            s.Close()
             Me.Close()
             Exit Sub
         End If

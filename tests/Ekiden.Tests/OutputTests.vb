@@ -166,4 +166,49 @@ Public Class OutputTests
         Assert.Equal({"excel.exe base.xls", "excel.exe base.xls", "excel.exe teamlist_base.xls", "excel.exe Result_base.xls", "excel.exe ChkList_base.xls"},
                      ExcelLog(5))
     End Sub
+
+    <Fact>
+    Public Sub AwardListWritesKukanAndBmnOnceWhenTeamsTieAtTheFirstPoint()
+        Results()
+        Sql("UPDATE 結果テーブル SET record = '0:15:30' WHERE number = 101 AND kukan_no = 1")
+        Start()
+        Ui.Expect(Of kekka_output)(Sub(f)
+                                       f.btnNyusyou.PerformClick()
+                                       f.Cancel_Button.PerformClick()
+                                   End Sub)
+        Ui.Expect(Of dlg_bunyusyo)(Sub(f)
+                                       f.txtNyusyo.Text = "3"
+                                       f.OK_Button.PerformClick()
+                                   End Sub)
+        Ui.Run(Sub() Menu.btnKekka.PerformClick())
+        Dim lines As List(Of String) = Csv("Result.csv").Split(vbLf).ToList()
+        Dim first As Integer = lines.FindIndex(Function(l) l.StartsWith("KUKAN"))
+        Assert.Equal({"KUKAN"",""3", "BMN"",""一般",
+                      "DETAIL"",""1"",""B"",""B1"",""0:15:00", "DETAIL"",""1"",""A"",""A1"",""0:15:00",
+                      "DETAIL"",""2"",""B"",""B2"",""0:15:30",
+                      "DETAIL"",""3"",""B"",""B3"",""0:16:00", "DETAIL"",""3"",""A"",""A3"",""0:16:00",
+                      "BMN"",""高校"}, lines.Skip(first).Take(8))
+    End Sub
+
+    <Fact>
+    Public Sub AReportWhoseParameterTableFailsClosesWithItsFileWritten()
+        Editions()
+        Sql("INSERT INTO 部門テーブル VALUES (1, 10, 1, '一般', 1)", "DROP TABLE 出力パラメタ")
+        Start()
+        Dim files As New List(Of String)
+        Dim reports As Func(Of kekka_output, Button)() = {Function(f) f.btnBUList, Function(f) f.btnKukanList, Function(f) f.btnNyusyou}
+        For Each report As Func(Of kekka_output, Button) In reports
+            Ui.Expect(Of kekka_output)(Sub(f) report(f).PerformClick())
+            If files.Count = 2 Then Ui.Expect(Of dlg_bunyusyo)(Sub(f)
+                                                                   f.txtNyusyo.Text = "3"
+                                                                   f.OK_Button.PerformClick()
+                                                               End Sub)
+            Ui.Answer("エラー", DialogResult.OK)
+            Ui.Run(Sub() Menu.btnKekka.PerformClick())
+            files.Add(Csv(If(files.Count = 2, "Result.csv", "Ekiden.csv")))
+        Next
+        Assert.Equal({"TITLE"",""市民駅伝"",""10"",""部門別成績一覧" & vbLf, "TITLE"",""市民駅伝"",""10"",""区間別成績一覧" & vbLf,
+                      "TITLE"",""市民駅伝"",""10"",""入賞一覧" & vbLf}, files)
+        Assert.Equal(3, Ui.Messages.FindAll(Function(m) m.StartsWith("エラー: 出力パラメタ(削除)")).Count)
+    End Sub
 End Class
