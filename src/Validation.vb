@@ -19,7 +19,7 @@ Public NotInheritable Class Validation
     ''' <param name="oTarget">対象文字列</param>
     ''' <returns>True : 変換可能, False : 変換不能</returns>
     Public Shared Function IsNumeric(ByVal oTarget As Object) As Boolean
-        ' Nothing here throws NullReferenceException from ToString.
-        Return Validation.IsNumeric(oTarget.ToString)
+        ' Nothing, like empty input, returns False.
+        Return oTarget IsNot Nothing AndAlso Validation.IsNumeric(oTarget.ToString)
     End Function
 End Class

@@ -129,6 +129,8 @@ Public Class bumon_dtl_set
                 End If
             End If
 
+            '失敗時はエラー表示済み。入力内容を残したまま画面に戻る
+            If bRet = False Then Exit Sub
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         End If
@@ -148,9 +150,9 @@ Public Class bumon_dtl_set
             Dim i As Integer = 0
             strDate.Clear()
             While i < grdBumonList.Rows.Count - 1
-                strDate.Add(grdBumonList.Item(0, i).Value.ToString & _
+                strDate.Add(grdBumonList.Item(0, i).Value & _
                             grdBumonList.Item(1, i).Value & _
-                            grdBumonList.Item(2, i).Value.ToString)
+                            grdBumonList.Item(2, i).Value)
                 i = i + 1
             End While
             ' Both lists are sorted so reordered rows still compare equal. Example: row 1, "一般",

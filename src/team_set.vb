@@ -233,6 +233,8 @@ Public Class team_set
             ' 現在表示行を保存
             If grdTeamList.CurrentRow.Index > 0 Then
                 g_DispLine = grdTeamList.CurrentRow.Index - 1
+            Else
+                g_DispLine = 0
             End If
             ' Called directly so the list refreshes now instead of waiting for the next
             ' activation.

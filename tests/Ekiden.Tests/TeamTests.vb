@@ -71,6 +71,9 @@ Public Class DivisionTests
                                         f.OK_Button.PerformClick()
                                         grid(0, 1).Value = "1"
                                         f.OK_Button.PerformClick()
+                                        ' The saved row replaced by one with no number: キャンセル still asks.
+                                        grid(0, 1).Value = Nothing
+                                        grid.Rows.RemoveAt(0)
                                         f.Cancel_Button.PerformClick()
                                     End Sub)
         Ui.Answer("注意", DialogResult.OK)
@@ -82,6 +85,7 @@ Public Class DivisionTests
         Assert.Equal({"注意: 部門№が入力されていません。", "注意: 部門№を数値に直してください。", "注意: 部門№が重複しています。"},
                      Ui.Messages.FindAll(Function(m) m.StartsWith("注意")))
         Assert.Equal({"1,一般,1"}, Query("SELECT bumon_no, bumon_name, kukan_id FROM 部門テーブル"))
+        Assert.False(Validation.IsNumeric(CObj(Nothing)), "an empty cell's value is not a number")
     End Sub
 
     ''' <summary>
