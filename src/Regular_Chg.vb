@@ -38,7 +38,7 @@ Public Class Regular_Chg
 
         If (MessageBox.Show("選手変更設定を登録して宜しいですか。", "確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = Windows.Forms.DialogResult.OK) Then
             With grdKukanList
-                If (.Rows.Count - 1 > 0) Then
+                If (.Rows.Count > 0) Then
                     '//2010/03/30 Add START ****
                     strMsg = "メンバー情報登録処理失敗"
                     wCount = 0
@@ -61,7 +61,7 @@ Public Class Regular_Chg
                             If (bRet = False) Then
                                 'エラー時 
                                 'エラー内容は既に FP_SetSQLでメッセージ表示済み 
-                                Exit Do
+                                Exit Sub
                             End If
                         End If
                         wCount = wCount + 1
@@ -89,7 +89,7 @@ Public Class Regular_Chg
                             If (bRet = False) Then
                                 'エラー時 
                                 'エラー内容は既に FP_SetSQLでメッセージ表示済み 
-                                Exit Do
+                                Exit Sub
                             End If
                         End If
                         wCount = wCount + 1
@@ -251,7 +251,7 @@ Public Class Regular_Chg
         End If
 
         'No Data
-        If (dtmTemp.Rows(0).Item(0) <= 0) Then
+        If (dtmTemp.Rows.Count <= 0 OrElse dtmTemp.Rows(0).Item(0) <= 0) Then
             MessageBox.Show("部門が設定されていません。", "注意", MessageBoxButtons.OK, MessageBoxIcon.Warning)
             Me.Close()
             Exit Sub

@@ -248,9 +248,9 @@ Public Class kekka_edit
                 i = i + 1
             Loop
 
-            'エラー内容は既に FP_SetSQL1 でメッセージ表示済み
+            'エラー内容は既に FP_SetSQL1 でメッセージ表示済み。閉じずに戻る
             If bRet = False Then
-                Exit For
+                Exit Sub
             End If
         Next k
 

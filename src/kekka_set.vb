@@ -90,12 +90,12 @@ Public Class kekka_set
         ' With no row or a blank value, the text box keeps its previous text.
         If adapter2.Rows.Count > 0 Then
             ' SW
-            If Trim(adapter2.Rows(0).Item(0)) <> "" Then
+            If Trim(adapter2.Rows(0).Item(0).ToString) <> "" Then
                 txtStartSWTime.Text = adapter2.Rows(0).Item(0)
             End If
 
             ' 大会
-            If Trim(adapter2.Rows(0).Item(1)) <> "" Then
+            If Trim(adapter2.Rows(0).Item(1).ToString) <> "" Then
                 txtTaikaiStartTime.Text = adapter2.Rows(0).Item(1)
             End If
 
@@ -124,7 +124,7 @@ Public Class kekka_set
             Exit Sub
         End If
 
-        cmbKukan.ValueMember = "kukan_id"
+        cmbKukan.ValueMember = "kukan_no"
         cmbKukan.DisplayMember = "kukan_no"
         cmbKukan.DataSource = adapter2
 
@@ -209,7 +209,7 @@ Public Class kekka_set
 
 
         If adapter2.Rows.Count > 0 Then
-            If Trim(adapter2.Rows(0).Item(0)) <> "" Then
+            If Trim(adapter2.Rows(0).Item(0).ToString) <> "" Then
                 txtStartSWTime.Text = adapter2.Rows(0).Item(0)
             End If
         End If
@@ -240,7 +240,7 @@ Public Class kekka_set
 
 
         If adapter2.Rows.Count > 0 Then
-            If Trim(adapter2.Rows(0).Item(0)) <> "" Then
+            If Trim(adapter2.Rows(0).Item(0).ToString) <> "" Then
                 txtTaikaiStartTime.Text = adapter2.Rows(0).Item(0)
             End If
         End If

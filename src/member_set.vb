@@ -155,6 +155,8 @@ Public Class member_set
                     I = I + 1
                 Loop
             End If
+            '失敗時はエラー表示済み。入力内容を残したまま画面に戻る
+            If bRet = False Then Exit Sub
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()
         Else
@@ -178,7 +180,7 @@ Public Class member_set
             Do While I < grdTeamMemberList.Rows.Count - 1
                 ' Same field order as the snapshot built at load. For example, name "A", sex 0,
                 ' age 20, year 3, flag 1, leg 2, seq 0 gives "A0203120".
-                strWK = grdTeamMemberList.Item(0, I).Value & grdTeamMemberList.Item(1, I).Value.ToString & grdTeamMemberList.Item(2, I).Value.ToString & grdTeamMemberList.Item(3, I).Value.ToString & grdTeamMemberList.Item(4, I).Value.ToString & grdTeamMemberList.Item(5, I).Value.ToString & grdTeamMemberList.Item(6, I).Value.ToString
+                strWK = grdTeamMemberList.Item(0, I).Value & grdTeamMemberList.Item(1, I).Value & grdTeamMemberList.Item(2, I).Value & grdTeamMemberList.Item(3, I).Value & grdTeamMemberList.Item(4, I).Value & grdTeamMemberList.Item(5, I).Value & grdTeamMemberList.Item(6, I).Value
                 temp_ArrayList.Add(strWK)
                 I = I + 1
             Loop

@@ -40,8 +40,7 @@ Private Sub Format_NumTextBox(ByVal strText As String, ByRef strRetText As Strin
     lngSecond = CLng(Mid(strWork, 5, 2))
 
     '時、分、秒数が所定範囲内なら表示セット
-    If (lngHour >= 0 And lngHour <= 24) And (lngMinit >= 0 And lngMinit <= 59) And (lngSecond >= 0 And lngSecond <= 59) Then
-        ' Hour 24 is accepted, so "240000" passes as 24時00分00秒.
+    If (lngHour >= 0 And lngHour <= 23) And (lngMinit >= 0 And lngMinit <= 59) And (lngSecond >= 0 And lngSecond <= 59) Then
         strRetText = String.Format("{0:00}時{1:00}分{2:00}秒", lngHour, lngMinit, lngSecond)
     Else
         strRetText = ""
@@ -113,7 +112,8 @@ End Sub
 
                 bUpdate_Flg = FP_SetSQL1(strSQL, "大会スタート時刻更新", "大会テーブル")
             End If
-            Me.Close()
+            '失敗時はエラー表示済み。閉じずに戻る
+            If bUpdate_Flg = True Then Me.Close()
         Else
             '閉じずに戻る
             Exit Sub
@@ -207,7 +207,7 @@ End Sub
 
         'レコードが存在し、空でない場合にtxtStartSwTimeへ表示
         If dtTable.Rows.Count > 0 Then
-            If Trim(dtTable.Rows(0).Item(0)) <> "" Then
+            If Trim(dtTable.Rows(0).Item(0).ToString) <> "" Then
                 txtStartSwTime.Text = dtTable.Rows(0).Item(0)
             End If
         End If

@@ -43,6 +43,7 @@ Public Class MemberTests
                           t.btnMember.PerformClick()
                           count = t.grdTeamList(7, 0).Value
                           t.btnMember.PerformClick()
+                          t.btnMember.PerformClick()
                       End Sub)
         Ui.Expect(Of member_set)(Sub(m)
                                      Assert.Equal("青葉クラブ", m.txtTeamName.Text)
@@ -57,6 +58,13 @@ Public Class MemberTests
                                      shown = String.Join(" ", Enumerable.Range(0, g.Rows.Count - 1).Select(Function(i) g(1, i).FormattedValue & "/" & g(4, i).FormattedValue & "/" & g(5, i).FormattedValue))
                                      m.Cancel_Button.PerformClick()
                                  End Sub)
+        ' A row replaced by one with only a name keeps the row count; キャンセル asks before discarding it.
+        Ui.Expect(Of member_set)(Sub(m)
+                                     m.grdTeamMemberList.Rows.RemoveAt(2)
+                                     m.grdTeamMemberList(0, m.grdTeamMemberList.Rows.Add()).Value = "高橋"
+                                     m.Cancel_Button.PerformClick()
+                                 End Sub)
+        Ui.Answer("確認", DialogResult.OK)
         Ui.Run(Sub() Menu.btnTeam.PerformClick())
         Assert.Equal({"1,7,0,山田,0,20,2,True,2", "1,7,1,佐藤,1,19,2,True,1", "1,7,2,鈴木,0,18,2,False,-1"},
                      Query("SELECT bumon_no, team_id, seq, name, sex, age, gakunen, player_flg, kukan_no FROM チーム詳細テーブル ORDER BY seq"))
@@ -97,6 +105,54 @@ Public Class MemberTests
                       "注意: 区間が設定されていません。", "注意: 区間が重複しています。"},
                      Ui.Messages.GetRange(0, 4))
         Assert.Equal({"0"}, Query("SELECT COUNT(*) FROM チーム詳細テーブル"))
+    End Sub
+
+    <Fact>
+    Public Sub MemberSetStaysOpenWhenTheSaveFails()
+        Team()
+        Sql("CREATE TRIGGER 追加拒否 BEFORE INSERT ON チーム詳細テーブル BEGIN SELECT RAISE(ABORT, '拒否'); END")
+        Start()
+        Register()
+        Dim result As DialogResult = DialogResult.OK
+        ExpectTeamSet(Sub(t) t.btnMember.PerformClick())
+        Ui.Expect(Of member_set)(Sub(m)
+                                     AddMember(m.grdTeamMemberList, "山田", "男", 20, False, Nothing)
+                                     m.OK_Button.PerformClick()
+                                     result = m.DialogResult
+                                     m.Close()
+                                 End Sub)
+        Ui.Answer("確認", DialogResult.OK)
+        Ui.Answer("エラー", DialogResult.OK)
+        Ui.Run(Sub() Menu.btnTeam.PerformClick())
+        Assert.Equal(DialogResult.None, result)
+    End Sub
+
+    <Fact>
+    Public Sub RegularChgSavesAOneLegDivisionAndClosesWhenTheDivisionIsGone()
+        Editions()
+        Sql("INSERT INTO 区間テーブル VALUES (1, 10, 2, 1)",
+            "INSERT INTO 区間詳細テーブル VALUES (1, 10, 2, 1)",
+            "INSERT INTO 部門テーブル VALUES (1, 10, 2, '短距離', 2)",
+            "INSERT INTO チームテーブル VALUES (1, 10, 8, '若葉', 2, 201, 1, '代表', '係')",
+            "INSERT INTO チーム詳細テーブル VALUES (1, 10, 2, 8, 0, '山田', 0, 20, 2, 0, -1, ' ')")
+        Start()
+        Register()
+        Ui.Expect(Of team_set)(Sub(t)
+                                   t.btnMember.PerformClick()
+                                   ' The division is deleted elsewhere while the team is still listed.
+                                   FP_SetSQL1("DELETE FROM 部門テーブル", "test", "test")
+                                   t.btnMember.PerformClick()
+                                   t.Cancel_Button.PerformClick()
+                               End Sub)
+        Ui.Expect(Of Regular_Chg)(Sub(r)
+                                      DivisionTests.Choose(r.grdKukanList, 3, 0, "山田")
+                                      r.OK_Button.PerformClick()
+                                  End Sub)
+        Ui.Answer("確認", DialogResult.OK)
+        Ui.Answer("注意", DialogResult.OK)
+        Ui.Run(Sub() Menu.btnSensyu.PerformClick())
+        Assert.Equal({"確認: 選手変更設定を登録して宜しいですか。", "注意: 部門が設定されていません。"}, Ui.Messages)
+        Assert.Equal({"0,True,1"}, Query("SELECT seq, player_flg, kukan_no FROM チーム詳細テーブル"))
     End Sub
 
     <Fact>
@@ -144,8 +200,9 @@ Public Class MemberTests
     End Sub
 
     ''' <summary>Queues starttime_edit with these digits typed and OK pressed.</summary>
-    Private Sub ExpectStartTime(digits As String)
+    Private Sub ExpectStartTime(digits As String, opened As List(Of String))
         Ui.Expect(Of starttime_edit)(Sub(s)
+                                         opened.Add(s.txtStartSwTime.Text)
                                          s.txtStartSwTime.Text = digits
                                          s.OK_Button.PerformClick()
                                      End Sub)
@@ -154,20 +211,23 @@ Public Class MemberTests
     <Fact>
     Public Sub StartTimesAreSavedAsDayFractionsAndShownInKekkaSet()
         Editions()
+        Sql("UPDATE 大会テーブル SET start_sw_time = NULL, start_taikai_time = NULL")
         Start()
         Register()
         Dim shown As String = Nothing
+        Dim opened As New List(Of String)
         ExpectKekkaSet(Sub(k)
                            k.btnSettei.PerformClick()
                            k.btnSettei2.PerformClick()
                            shown = k.txtStartSWTime.Text & "/" & k.txtTaikaiStartTime.Text
                        End Sub)
-        ExpectStartTime("90000")
+        ExpectStartTime("90000", opened)
         Ui.Answer("確認", DialogResult.OK)
-        ExpectStartTime("103000")
+        ExpectStartTime("103000", opened)
         Ui.Answer("確認", DialogResult.OK)
         Ui.Run(Sub() Menu.btnKiroku.PerformClick())
         Assert.Equal("09時00分00秒/10時30分00秒", shown)
+        Assert.Equal({"0時00分00秒", "0時00分00秒"}, opened)
         Assert.Equal({"確認: 登録して宜しいですか。", "確認: 登録して宜しいですか。"}, Ui.Messages)
         Assert.Equal({"0.375,0.4375"},
                      Query("SELECT start_sw_time, start_taikai_time FROM 大会テーブル WHERE taikai_id = 1"))

@@ -93,6 +93,7 @@ Public Class RecordTests
                                    End Sub)
         Ui.Expect(Of kekka_set)(Sub(f)
                                     f.cmbKukan.SelectedIndex = point - 1
+                                    Assert.Equal(point.ToString(), Convert.ToString(f.cmbKukan.SelectedValue))
                                     f.btnSet.PerformClick()
                                     f.OK_Button.PerformClick()
                                     f.Cancel_Button.PerformClick()
