@@ -199,6 +199,8 @@ Public Class Regular_Chg
         'No Data
         If (dtmTemp.Rows.Count <= 0) Then
             MessageBox.Show("メンバーが設定されていません。", "注意", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            ' Under Mono, Close alone is ignored while the list that opened this dialog is the active modal form.
+            Me.DialogResult = Windows.Forms.DialogResult.Cancel
             Me.Close()
             Exit Sub
         Else
@@ -253,7 +255,6 @@ Public Class Regular_Chg
         'No Data
         If (dtmTemp.Rows.Count <= 0 OrElse dtmTemp.Rows(0).Item(0) <= 0) Then
             MessageBox.Show("部門が設定されていません。", "注意", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            ' Under Mono, Close alone is ignored while the list that opened this dialog is the active modal form.
             Me.DialogResult = Windows.Forms.DialogResult.Cancel
             Me.Close()
             Exit Sub
