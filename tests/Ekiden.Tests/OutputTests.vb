@@ -34,6 +34,14 @@ Public Class OutputTests
         Sql(rows.ToArray())
     End Sub
 
+    ''' <summary>Queues dlg_bunyusyo answered with 3 places and OK.</summary>
+    Private Sub ExpectThreePrizes()
+        Ui.Expect(Of dlg_bunyusyo)(Sub(f)
+                                       f.txtNyusyo.Text = "3"
+                                       f.OK_Button.PerformClick()
+                                   End Sub)
+    End Sub
+
     Private Function Csv(name As String) As String
         Return File.ReadAllText(name, Encoding.Default).Replace(vbCrLf, vbLf)
     End Function
@@ -62,10 +70,7 @@ Public Class OutputTests
                                        f.btnNyusyou.PerformClick()
                                        f.Cancel_Button.PerformClick()
                                    End Sub)
-        Ui.Expect(Of dlg_bunyusyo)(Sub(f)
-                                       f.txtNyusyo.Text = "3"
-                                       f.OK_Button.PerformClick()
-                                   End Sub)
+        ExpectThreePrizes()
         Ui.Expect(Of dlg_bunyusyo)(Sub(f) f.Cancel_Button.PerformClick())
         Ui.Expect(Of dlg_bunyusyo)(Sub(f) f.OK_Button.PerformClick())
         Ui.Run(Sub() Menu.btnKekka.PerformClick())
@@ -176,10 +181,7 @@ Public Class OutputTests
                                        f.btnNyusyou.PerformClick()
                                        f.Cancel_Button.PerformClick()
                                    End Sub)
-        Ui.Expect(Of dlg_bunyusyo)(Sub(f)
-                                       f.txtNyusyo.Text = "3"
-                                       f.OK_Button.PerformClick()
-                                   End Sub)
+        ExpectThreePrizes()
         Ui.Run(Sub() Menu.btnKekka.PerformClick())
         Dim lines As List(Of String) = Csv("Result.csv").Split(vbLf).ToList()
         Dim first As Integer = lines.FindIndex(Function(l) l.StartsWith("KUKAN"))
@@ -199,10 +201,7 @@ Public Class OutputTests
         Dim reports As Func(Of kekka_output, Button)() = {Function(f) f.btnBUList, Function(f) f.btnKukanList, Function(f) f.btnNyusyou}
         For Each report As Func(Of kekka_output, Button) In reports
             Ui.Expect(Of kekka_output)(Sub(f) report(f).PerformClick())
-            If files.Count = 2 Then Ui.Expect(Of dlg_bunyusyo)(Sub(f)
-                                                                   f.txtNyusyo.Text = "3"
-                                                                   f.OK_Button.PerformClick()
-                                                               End Sub)
+            If files.Count = 2 Then ExpectThreePrizes()
             Ui.Answer("エラー", DialogResult.OK)
             Ui.Run(Sub() Menu.btnKekka.PerformClick())
             files.Add(Csv(If(files.Count = 2, "Result.csv", "Ekiden.csv")))
