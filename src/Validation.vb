@@ -8,9 +8,10 @@ Public NotInheritable Class Validation
     ''' <param name="stTarget">対象文字列</param>
     ''' <returns>True : 変換可能, False : 変換不能</returns>
     Public Shared Function IsNumeric(ByVal stTarget As String) As Boolean
-        ' A literal passed ByRef receives the parsed value, so that value is discarded. Empty or
-        ' Nothing input returns False. Parsing uses the current culture.
-        Return Double.TryParse(stTarget, 511)
+        ' The parsed value is discarded. Empty or Nothing input returns False. Parsing uses the
+        ' current culture.
+        Dim dValue As Double
+        Return Double.TryParse(stTarget, dValue)
     End Function
 
     ''' <summary>
