@@ -9,7 +9,6 @@ Public Class starttime_edit
     Dim bLoadFlg As Boolean
 
 Private Sub Format_NumTextBox(ByVal strText As String, ByRef strRetText As String)
-    Dim num As Integer
     Dim lngHour As Long
     Dim lngMinit As Long
     Dim lngSecond As Long
@@ -27,8 +26,8 @@ Private Sub Format_NumTextBox(ByVal strText As String, ByRef strRetText As Strin
     End If
 
     '全長6桁になるように先頭に"0"を連結
-    Do While num < 6 - strWork.Length()
-        ' num stays 0, so this pads until six digits, e.g. "1234" becomes "001234".
+    Do While strWork.Length() < 6
+        ' For example, "1234" becomes "001234".
         strWork = "0" & strWork
     Loop
 
@@ -50,7 +49,6 @@ End Sub
 
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Dim bUpdate_Flg As Boolean   'UPDATEの結果
-        Dim dtTable As New DataTable         'テーブル
         Dim strTime As String        'スタートタイム
         Dim strMsg As String          'エラーメッセージ
         Dim strSQL As String
@@ -141,7 +139,7 @@ End Sub
 
     End Sub
 
-    Private Sub kuriage_edit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub starttime_edit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         Dim Idx As Integer          'カレントインデックス
 
@@ -218,7 +216,7 @@ End Sub
 
     End Sub
 
-    Private Sub txtKuriageTime_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStartSwTime.KeyPress
+    Private Sub txtStartSwTime_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtStartSwTime.KeyPress
         Dim strWork As String
         strWork = ""
 
@@ -239,7 +237,7 @@ End Sub
 
     End Sub
 
-    Private Sub txtKuriageTime_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStartSwTime.Leave
+    Private Sub txtStartSwTime_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtStartSwTime.Leave
         Dim strTime As String        'スタートタイム
 
         '数字書式の編集
