@@ -131,7 +131,7 @@ Public Class Regular_Chg
 
     Private Sub Regular_Chg_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
-        Dim wKukan As Integer
+        Dim wTaikai As Integer
         Dim wTeam As Integer
         Dim wCount As Integer
         Dim wCount2 As Integer
@@ -139,7 +139,7 @@ Public Class Regular_Chg
 
         ' //2007/08/06 大会名・回数(大会インデックス)・大会IDを[txtKaisu][フォーム上]→[DGV]より取得  START
         '初期カーソルを取得
-        wKukan = frmMAINMENU.GrdTailaiList.CurrentRow.Index     '//2011/03/31 Chg
+        wTaikai = frmMAINMENU.GrdTailaiList.CurrentRow.Index     '//2011/03/31 Chg
         wTeam = team_set.grdTeamList.CurrentRow.Index
 
         wCount = 0
@@ -163,9 +163,9 @@ Public Class Regular_Chg
             g_RegExist = True       '//2011/03/31 Add
         End If
 
-        txtTaikai_name.Text = frmMAINMENU.GrdTailaiList(0, wKukan).Value      '大会名
-        txtKaisu.Text = frmMAINMENU.GrdTailaiList(1, wKukan).Value            '回数
-        txtTaikai_id.Text = frmMAINMENU.GrdTailaiList(3, wKukan).Value        '大会ID
+        txtTaikai_name.Text = frmMAINMENU.GrdTailaiList(0, wTaikai).Value     '大会名
+        txtKaisu.Text = frmMAINMENU.GrdTailaiList(1, wTaikai).Value           '回数
+        txtTaikai_id.Text = frmMAINMENU.GrdTailaiList(3, wTaikai).Value       '大会ID
         txtTeamID.Text = team_set.grdTeamList(0, wTeam).Value                 'チームID
         txtTeamName.Text = team_set.grdTeamList(1, wTeam).Value               'チーム名称
         txtBumonID.Text = team_set.grdTeamList(2, wTeam).Value

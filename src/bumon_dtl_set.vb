@@ -8,7 +8,7 @@ Public Class bumon_dtl_set
     ''' <param name="e"></param>
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         Dim bRet As Boolean
-        Dim iBunomNo As Integer
+        Dim iBumonNo As Integer
         '----------------------------------------
         ' 入力データチェック
         '----------------------------------------
@@ -38,12 +38,12 @@ Public Class bumon_dtl_set
         While i < grdBumonList.Rows.Count - 1
             ' Every number was checked present and numeric in the first pass, so CInt here runs
             ' only on numeric text.
-            iBunomNo = CInt(grdBumonList.Item(0, i).Value)
+            iBumonNo = CInt(grdBumonList.Item(0, i).Value)
             ' Each row is compared with every other real row; when two rows share a number, the
             ' earlier one is selected.
             For j As Integer = 0 To grdBumonList.Rows.Count - 2
                 If j <> i Then
-                    If iBunomNo = grdBumonList.Item(0, j).Value Then
+                    If iBumonNo = grdBumonList.Item(0, j).Value Then
                         MessageBox.Show("部門№が重複しています。", _
                                         "注意", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
                         grdBumonList.Item(0, i).Selected = True
@@ -141,28 +141,28 @@ Public Class bumon_dtl_set
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
-        Dim strDate As New ArrayList
+        Dim strData As New ArrayList
         Dim flg As Boolean = True
 
         ' 変更がある場合のみ
         If strIniData.Count = grdBumonList.Rows.Count - 1 Then
             strIniData.Sort()
             Dim i As Integer = 0
-            strDate.Clear()
+            strData.Clear()
             While i < grdBumonList.Rows.Count - 1
-                strDate.Add(grdBumonList.Item(0, i).Value & _
+                strData.Add(grdBumonList.Item(0, i).Value & _
                             grdBumonList.Item(1, i).Value & _
                             grdBumonList.Item(2, i).Value)
                 i = i + 1
             End While
             ' Both lists are sorted so reordered rows still compare equal. Example: row 1, "一般",
             ' leg id 3 gives "1一般3" in both lists.
-            strDate.Sort()
+            strData.Sort()
 
             i = 0
 
             While i < grdBumonList.Rows.Count - 1
-                If strIniData.Item(i) <> strDate.Item(i) Then
+                If strIniData.Item(i) <> strData.Item(i) Then
                     flg = False
                     Exit While
                 End If

@@ -16,8 +16,8 @@ Public Class member_set
     Private Sub OK_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OK_Button.Click
         ' The division number comes from the current row of team_set's grid, so that row must not
         ' move while this dialog is open.
-        Dim intDepth1 As Integer = team_set.grdTeamList.CurrentRow.Index
-        Dim intKubun As Integer
+        Dim intTeamRow As Integer = team_set.grdTeamList.CurrentRow.Index
+        Dim intKukan As Integer
         Dim I As Integer
         Dim strSQL As String
 
@@ -67,11 +67,11 @@ Public Class member_set
         ' pair is the one selected.
         Do While I < grdTeamMemberList.Rows.Count - 1
             If grdTeamMemberList.Item(4, I).Value <> 0 Then
-                intKubun = grdTeamMemberList.Item(5, I).Value
+                intKukan = grdTeamMemberList.Item(5, I).Value
                 For a = 0 To grdTeamMemberList.Rows.Count - 1 - 1
                     If grdTeamMemberList.Item(4, a).Value <> 0 Then
                         If a <> I Then
-                            If intKubun = grdTeamMemberList.Item(5, a).Value Then
+                            If intKukan = grdTeamMemberList.Item(5, a).Value Then
                                 MessageBox.Show("区間が重複しています。", "注意", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                                 grdTeamMemberList.Item(5, I).Selected = True
                                 Exit Sub
@@ -95,7 +95,7 @@ Public Class member_set
             strSQL = "DELETE FROM チーム詳細テーブル WHERE " & _
                                     "taikai_id = " & txtTaikai_id.Text & _
                                     " AND kaisu = " & txtKaisu.Text & _
-                                    " AND bumon_no = " & team_set.grdTeamList.Item(2, intDepth1).Value & _
+                                    " AND bumon_no = " & team_set.grdTeamList.Item(2, intTeamRow).Value & _
                                     " AND team_id = " & txtTeamID.Text & _
                                     " ;"
             bRet = FP_SetSQL1(strSQL, "部門詳細削除", "部門テーブル")
@@ -110,7 +110,7 @@ Public Class member_set
                     strSQL = strSQL & "VALUES ("
                     strSQL = strSQL & txtTaikai_id.Text & ","                           '大会ＩＤ
                     strSQL = strSQL & txtKaisu.Text & ","
-                    strSQL = strSQL & team_set.grdTeamList.Item(2, intDepth1).Value & ","   '部門番号
+                    strSQL = strSQL & team_set.grdTeamList.Item(2, intTeamRow).Value & ","   '部門番号
                     strSQL = strSQL & txtTeamID.Text & ","                              'チームＩＤ
                     ' seq is renumbered from the grid position (0, 1, 2 …), not taken from the
                     ' hidden SEQ column.
@@ -167,7 +167,7 @@ Public Class member_set
     Private Sub Cancel_Button_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Cancel_Button.Click
 
         Dim temp_ArrayList As ArrayList = New ArrayList
-        Dim bx As Boolean = True
+        Dim flgMatch As Boolean = True
         ' A different row count is treated as changed without comparing contents.
         If strIniData.Count = grdTeamMemberList.Rows.Count - 1 Then
             ' Both lists are sorted before comparing, so reordering rows alone does not count as a
@@ -188,21 +188,21 @@ Public Class member_set
             I = 0
             Do While I < grdTeamMemberList.Rows.Count - 1
                 If strIniData(I) <> temp_ArrayList(I) Then
-                    bx = False
+                    flgMatch = False
                     Exit Do
                 End If
                 I = I + 1
             Loop
             ' Unchanged: closes without asking.
-            If bx = True Then
+            If flgMatch = True Then
                 Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
                 Me.Close()
             End If
         Else
-            bx = False
+            flgMatch = False
         End If
 
-        If bx = False Then
+        If flgMatch = False Then
             If Windows.Forms.MessageBox.Show("メンバー情報をキャンセルし、編集内容を破棄します。宜しいですか？" _
                                 , "確認", Windows.Forms.MessageBoxButtons.OKCancel _
                                 , Windows.Forms.MessageBoxIcon.Information) = Windows.Forms.DialogResult.OK Then
@@ -219,8 +219,8 @@ Public Class member_set
 
     Private Sub member_set_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Needs a current row in both the meet grid and the team grid.
-        Dim intDepth As Integer = frmMAINMENU.GrdTailaiList.CurrentRow.Index
-        Dim intDepth1 As Integer = team_set.grdTeamList.CurrentRow.Index
+        Dim intTaikaiRow As Integer = frmMAINMENU.GrdTailaiList.CurrentRow.Index
+        Dim intTeamRow As Integer = team_set.grdTeamList.CurrentRow.Index
         'プロダクトＩＤを取得（トップ専用）
         Dim mkReg As RegistryKey = Registry.CurrentUser.OpenSubKey("Software\Ekiden\ProductKey", False)
         If mkReg Is Nothing Then
@@ -231,12 +231,12 @@ Public Class member_set
 
         ' Meet grid columns used: 0 name, 1 kaisu, 3 id. Team grid columns used: 0 id, 1 name, 2
         ' division number.
-        txtTaikai_name.Text = frmMAINMENU.GrdTailaiList.Item(0, intDepth).Value
-        txtKaisu.Text = frmMAINMENU.GrdTailaiList.Item(1, intDepth).Value
-        txtTaikai_id.Text = frmMAINMENU.GrdTailaiList.Item(3, intDepth).Value
+        txtTaikai_name.Text = frmMAINMENU.GrdTailaiList.Item(0, intTaikaiRow).Value
+        txtKaisu.Text = frmMAINMENU.GrdTailaiList.Item(1, intTaikaiRow).Value
+        txtTaikai_id.Text = frmMAINMENU.GrdTailaiList.Item(3, intTaikaiRow).Value
 
-        txtTeamID.Text = team_set.grdTeamList.Item(0, intDepth1).Value
-        txtTeamName.Text = team_set.grdTeamList.Item(1, intDepth1).Value
+        txtTeamID.Text = team_set.grdTeamList.Item(0, intTeamRow).Value
+        txtTeamName.Text = team_set.grdTeamList.Item(1, intTeamRow).Value
 
 
         Dim dtWK As New DataTable("kukanTable")
@@ -259,7 +259,7 @@ Public Class member_set
                             " AND A.kukan_id = B.kukan_id " & _
                             " AND A.taikai_id = B.taikai_id " & _
                             " AND A.kaisu = B.kaisu " & _
-                            " AND B.bumon_no = " & team_set.grdTeamList.Item(2, intDepth1).Value & _
+                            " AND B.bumon_no = " & team_set.grdTeamList.Item(2, intTeamRow).Value & _
                             " ORDER BY 1;"
         dataTable = FP_GetDataAdapter(strSQL, "wkKUKAN_NO", strERR_MSG)
         '処理可否チェック
@@ -325,7 +325,7 @@ Public Class member_set
         strSQL = "SELECT [name], sex, age, gakunen, player_flg, kukan_no, seq FROM チーム詳細テーブル WHERE " & _
                             "taikai_id = " & txtTaikai_id.Text & _
                             " AND kaisu = " & txtKaisu.Text & _
-                            " AND bumon_no = " & team_set.grdTeamList.Item(2, intDepth1).Value & _
+                            " AND bumon_no = " & team_set.grdTeamList.Item(2, intTeamRow).Value & _
                             " AND team_id = " & txtTeamID.Text & _
                             " ORDER BY seq;"
         dataTable = FP_GetDataAdapter(strSQL, "wkTEAM_LIST", strERR_MSG)

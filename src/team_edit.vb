@@ -122,7 +122,7 @@ Public Class team_edit
     ''' 画面初期表示。画面は使い回されるので、毎回すべての項目を設定し直す。
     ''' </summary>
     Private Sub team_edit_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim intDepth As Integer = frmMAINMENU.GrdTailaiList.CurrentRow.Index
+        Dim intTaikaiRow As Integer = frmMAINMENU.GrdTailaiList.CurrentRow.Index
         Dim dtTable As DataTable
         Dim strMsg As String
         Dim strSQL As String
@@ -135,9 +135,9 @@ Public Class team_edit
             OK_Button.Enabled = True
         End If
 
-        txtTaikai_name.Text = frmMAINMENU.GrdTailaiList.Item(0, intDepth).Value
-        txtKaisu.Text = frmMAINMENU.GrdTailaiList.Item(1, intDepth).Value
-        txtTaikai_id.Text = frmMAINMENU.GrdTailaiList.Item(3, intDepth).Value
+        txtTaikai_name.Text = frmMAINMENU.GrdTailaiList.Item(0, intTaikaiRow).Value
+        txtKaisu.Text = frmMAINMENU.GrdTailaiList.Item(1, intTaikaiRow).Value
+        txtTaikai_id.Text = frmMAINMENU.GrdTailaiList.Item(3, intTaikaiRow).Value
 
         '前回の入力内容をクリア
         txtTeamID.Text = ""
@@ -205,8 +205,8 @@ Public Class team_edit
             cmbSchool.SelectedIndex = 0
         Else
             '変更するチームを取得する
-            Dim intDepth1 As Integer = team_set.grdTeamList.CurrentRow.Index
-            txtTeamID.Text = team_set.grdTeamList.Item(0, intDepth1).Value.ToString
+            Dim intTeamRow As Integer = team_set.grdTeamList.CurrentRow.Index
+            txtTeamID.Text = team_set.grdTeamList.Item(0, intTeamRow).Value.ToString
             strMsg = "チーム情報の取得失敗"
             strSQL = "SELECT team_name, bumon_no, number, school_id, daihyou, sensyukakari FROM チームテーブル " & _
                      "WHERE taikai_id = ? AND kaisu = ? AND team_id = ?;"

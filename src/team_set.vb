@@ -117,7 +117,7 @@ Public Class team_set
     Private Sub team_set_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         ' Depends on the main menu grid having a current row. Its columns 0, 1 and 3 supply the
         ' tournament name, edition and tournament id.
-        Dim dblCurrent As Integer = frmMAINMENU.GrdTailaiList.CurrentRow.Index
+        Dim intCurrent As Integer = frmMAINMENU.GrdTailaiList.CurrentRow.Index
 
         ''レジストリキーのオープン
         Dim rkey As RegistryKey = _
@@ -137,9 +137,9 @@ Public Class team_set
         Dim strSQL As String
         Dim rectBUMON_LIST As DataTable
 
-        txtTaikai_name.Text = frmMAINMENU.GrdTailaiList(0, dblCurrent).Value
-        txtKaisu.Text = frmMAINMENU.GrdTailaiList(1, dblCurrent).Value
-        txtTaikai_id.Text = frmMAINMENU.GrdTailaiList(3, dblCurrent).Value
+        txtTaikai_name.Text = frmMAINMENU.GrdTailaiList(0, intCurrent).Value
+        txtKaisu.Text = frmMAINMENU.GrdTailaiList(1, intCurrent).Value
+        txtTaikai_id.Text = frmMAINMENU.GrdTailaiList(3, intCurrent).Value
 
         ' A flag of 1 means team setup; any other value means runner change, which hides add,
         ' change and delete.
@@ -206,9 +206,9 @@ Public Class team_set
         Dim blnResult As Boolean
         Dim strMessage As String
         Dim strSQL As String
-        Dim dblRowNo As Integer
+        Dim intRowNo As Integer
         ' 現在表示行を保存
-        dblRowNo = grdTeamList.CurrentRow.Index
+        intRowNo = grdTeamList.CurrentRow.Index
 
         If MessageBox.Show("チーム情報を削除して宜しいですか。", "確認", MessageBoxButtons.OKCancel, MessageBoxIcon.Information) = vbOK Then
 
@@ -216,7 +216,7 @@ Public Class team_set
             ' Member details go first, and the team row is deleted only if that succeeded.
             strSQL = "DELETE FROM チーム詳細テーブル " & _
                   "WHERE taikai_id = " & txtTaikai_id.Text & " AND kaisu = " & txtKaisu.Text & _
-                  " AND team_id = " & grdTeamList(0, dblRowNo).Value & ";"
+                  " AND team_id = " & grdTeamList(0, intRowNo).Value & ";"
             blnResult = False
             blnResult = FP_SetSQL1(strSQL, "チーム詳細削除", "チーム詳細テーブル")
 
@@ -224,7 +224,7 @@ Public Class team_set
                 strMessage = "チーム情報削除処理失敗"
                 strSQL = "DELETE FROM チームテーブル " & _
                          "WHERE taikai_id = " & txtTaikai_id.Text & " AND kaisu = " & txtKaisu.Text & _
-                         " AND team_id = " & grdTeamList(0, dblRowNo).Value & ";"
+                         " AND team_id = " & grdTeamList(0, intRowNo).Value & ";"
                 blnResult = False
                 blnResult = FP_SetSQL1(strSQL, "チーム削除", "チームテーブル")
             End If
