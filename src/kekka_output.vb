@@ -55,7 +55,6 @@ Public Class kekka_output
         Dim myTable01 As New DataTable
         Dim myTable02 As New DataTable
         Dim myTable03 As New DataTable
-        Dim myTable04 As New DataTable
         Dim i, j, k, cj, hi, cnt, jyun As Integer
         Dim bumon_no, kukan_id, kukan_no, number As Integer
         Dim strSttime, strLap, strSplit, strPreSplit, strCur, strPre As String
@@ -1107,7 +1106,7 @@ Public Class kekka_output
         Dim myTable02 As New DataTable
         Dim myTable03 As New DataTable
         Dim objXls As Object
-        Dim i, j, k, iTeam, iPro_step As Integer
+        Dim i, j, k, iBU, iPro_step As Integer
         Dim strTemp, strTemp2, strTemp3, strTemp4 As String
 
         Dim col As Cursor
@@ -1159,7 +1158,7 @@ Public Class kekka_output
         '部門数分の繰り返し
         For i = 0 To myTable01.Rows.Count - 1
 
-            iTeam = myTable01.Rows(i)(0)
+            iBU = myTable01.Rows(i)(0)
             strTemp = myTable01.Rows(i)(1)
             strErrMsg = "チーム情報の取得失敗"
 
@@ -1167,7 +1166,7 @@ Public Class kekka_output
             ' team in a division.
             strSQL = "SELECT A.team_id, A.team_name, A.number, C.school_name, A.daihyou, A.sensyukakari, MAX(B.seq) + 1, A.school_id " & _
                      "FROM チームテーブル A, チーム詳細テーブル B, 学校マスタ C " & _
-                     "WHERE A.taikai_id = " & txtTaikai_id.Text & " AND A.kaisu = " & txtKaisu.Text & " AND A.bumon_no = " & iTeam & " " & _
+                     "WHERE A.taikai_id = " & txtTaikai_id.Text & " AND A.kaisu = " & txtKaisu.Text & " AND A.bumon_no = " & iBU & " " & _
                      "AND A.taikai_id = B.taikai_id AND A.kaisu = B.kaisu AND A.bumon_no = B.bumon_no AND A.school_id = C.school_id " & _
                      "GROUP BY A.team_id, A.team_name, A.number, C.school_name, A.daihyou, A.sensyukakari, A.school_id"
 
@@ -1209,12 +1208,12 @@ Public Class kekka_output
                     ' every assigned runner. Each group is ordered by seq.
                     strSQL = "SELECT name, sex, age, gakunen, kukan_no, seq " & _
                              "FROM チーム詳細テーブル " & _
-                             "WHERE taikai_id = " & txtTaikai_id.Text & " AND kaisu = " & txtKaisu.Text & " AND bumon_no = " & iTeam & " AND team_id = " & myTable02.Rows(j)(0).ToString & " " & _
+                             "WHERE taikai_id = " & txtTaikai_id.Text & " AND kaisu = " & txtKaisu.Text & " AND bumon_no = " & iBU & " AND team_id = " & myTable02.Rows(j)(0).ToString & " " & _
                              "AND kukan_no > 0 " & _
                              "UNION ALL " & _
                              "SELECT name, sex, age, gakunen, 99 as kukan_no, seq " & _
                              "FROM チーム詳細テーブル " & _
-                             "WHERE taikai_id = " & txtTaikai_id.Text & " AND kaisu = " & txtKaisu.Text & " AND bumon_no = " & iTeam & " AND team_id = " & myTable02.Rows(j)(0).ToString & " " & _
+                             "WHERE taikai_id = " & txtTaikai_id.Text & " AND kaisu = " & txtKaisu.Text & " AND bumon_no = " & iBU & " AND team_id = " & myTable02.Rows(j)(0).ToString & " " & _
                              "AND kukan_no <= 0 " & _
                              "ORDER BY 5, 6"
 

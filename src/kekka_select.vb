@@ -21,12 +21,10 @@ Public Class kekka_select
         Dim intIndex As Integer
         Dim strSQL As String
         Dim dtbKukan As System.Data.DataTable
-        Dim dtb As System.Data.DataTable
 
         'メインメニュー画面のDatagridview取得
         intIndex = frmMAINMENU.GrdTailaiList.CurrentRow.Index
         dtbKukan = New System.Data.DataTable
-        dtb = New System.Data.DataTable
 
         '大会名やら回数を取得
         txtTaikai_name.Text = frmMAINMENU.GrdTailaiList.Item(0, intIndex).Value

@@ -24,12 +24,11 @@ Public Class kekka_set
         ' The main menu grid must have a current row. Columns 0, 1 and 3 supply the tournament
         ' name, the count and the ID.
         Dim CuRow As Integer = frmMAINMENU.GrdTailaiList.CurrentRow.Index
-        Dim adapter2 As New DataTable
+        Dim dtbTime As New DataTable
 
 
         '   ダイアログの初期設定
-        Dim adapter1 As New DataTable
-        Dim adapter3 As New DataTable
+        Dim dtbKukan As New DataTable
 
         Me.Text = "09:区間選択画面（記録入力）"
 
@@ -54,7 +53,7 @@ Public Class kekka_set
                 "WHERE taikai_id = " & txtTaikai_id.Text & " " & _
                     "AND kaisu = " & txtKaisu.Text & "  " & _
                 "ORDER BY 1;"
-        adapter3 = FP_GetDataAdapter(sSql, "部門情報", sResult)
+        dtbKukan = FP_GetDataAdapter(sSql, "部門情報", sResult)
 
         If sResult <> "" Then
             MessageBox.Show(sResult, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -66,7 +65,7 @@ Public Class kekka_set
         ' change handler builds its SQL from it.
         cmbKukan_Su.ValueMember = "kukan_id"
         cmbKukan_Su.DisplayMember = "kukan_su"
-        cmbKukan_Su.DataSource = adapter3
+        cmbKukan_Su.DataSource = dtbKukan
 
         ' Fills the relay-point list for the first leg-count entry. Without this call it could
         ' stay empty until the user changes the leg count.
@@ -78,7 +77,7 @@ Public Class kekka_set
         sSql = "SELECT format([start_sw_time],'hh時mm分ss秒'), format([start_taikai_time],'hh時mm分ss秒') FROM 大会テーブル " & _
             "WHERE taikai_id = " & txtTaikai_id.Text & _
             " AND kaisu = " & txtKaisu.Text & ";"
-        adapter2 = FP_GetDataAdapter(sSql, "スタートタイム取得", sResult)
+        dtbTime = FP_GetDataAdapter(sSql, "スタートタイム取得", sResult)
 
         If sResult <> "" Then
             MessageBox.Show(sResult, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -88,15 +87,15 @@ Public Class kekka_set
 
 
         ' With no row or a blank value, the text box keeps its previous text.
-        If adapter2.Rows.Count > 0 Then
+        If dtbTime.Rows.Count > 0 Then
             ' SW
-            If Trim(adapter2.Rows(0).Item(0).ToString) <> "" Then
-                txtStartSWTime.Text = adapter2.Rows(0).Item(0)
+            If Trim(dtbTime.Rows(0).Item(0).ToString) <> "" Then
+                txtStartSWTime.Text = dtbTime.Rows(0).Item(0)
             End If
 
             ' 大会
-            If Trim(adapter2.Rows(0).Item(1).ToString) <> "" Then
-                txtTaikaiStartTime.Text = adapter2.Rows(0).Item(1)
+            If Trim(dtbTime.Rows(0).Item(1).ToString) <> "" Then
+                txtTaikaiStartTime.Text = dtbTime.Rows(0).Item(1)
             End If
 
         End If
@@ -107,7 +106,7 @@ Public Class kekka_set
     Private Sub cmbKukan_Su_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmbKukan_Su.SelectedIndexChanged
         Dim sResult As String
         Dim sSql As String
-        Dim adapter2 As DataTable
+        Dim dtbPoint As DataTable
         Dim CuRow As Integer = frmMAINMENU.GrdTailaiList.CurrentRow.Index
         ' 区間情報の取得
         sResult = "区間情報の取得失敗"
@@ -116,7 +115,7 @@ Public Class kekka_set
             " AND kaisu = " & txtKaisu.Text & _
             " AND kukan_id = " & cmbKukan_Su.SelectedValue & _
             " ORDER BY 1;"
-        adapter2 = FP_GetDataAdapter(sSql, "区間情報", sResult)
+        dtbPoint = FP_GetDataAdapter(sSql, "区間情報", sResult)
 
         If sResult <> "" Then
             MessageBox.Show(sResult, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -126,7 +125,7 @@ Public Class kekka_set
 
         cmbKukan.ValueMember = "kukan_no"
         cmbKukan.DisplayMember = "kukan_no"
-        cmbKukan.DataSource = adapter2
+        cmbKukan.DataSource = dtbPoint
 
     End Sub
 
@@ -188,7 +187,7 @@ Public Class kekka_set
     Private Sub btnSettei_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSettei.Click
         Dim sResult As String
         Dim sSql As String
-        Dim adapter2 As New DataTable
+        Dim dtbTime As New DataTable
 
         ' 1 pairs with the stopwatch time reread below, and 2 with the race start time.
         txtInFlg.Text = 1
@@ -199,7 +198,7 @@ Public Class kekka_set
         sSql = "SELECT format([start_sw_time],'hh時mm分ss秒') FROM 大会テーブル " & _
             "WHERE taikai_id = " & txtTaikai_id.Text & _
             " AND kaisu = " & txtKaisu.Text & ";"
-        adapter2 = FP_GetDataAdapter(sSql, "スタートタイム取得", sResult)
+        dtbTime = FP_GetDataAdapter(sSql, "スタートタイム取得", sResult)
 
         If sResult <> "" Then
             MessageBox.Show(sResult, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -208,9 +207,9 @@ Public Class kekka_set
         End If
 
 
-        If adapter2.Rows.Count > 0 Then
-            If Trim(adapter2.Rows(0).Item(0).ToString) <> "" Then
-                txtStartSWTime.Text = adapter2.Rows(0).Item(0)
+        If dtbTime.Rows.Count > 0 Then
+            If Trim(dtbTime.Rows(0).Item(0).ToString) <> "" Then
+                txtStartSWTime.Text = dtbTime.Rows(0).Item(0)
             End If
         End If
 
@@ -220,7 +219,7 @@ Public Class kekka_set
     Private Sub btnSettei2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSettei2.Click
         Dim sResult As String
         Dim sSql As String
-        Dim adapter2 As New DataTable
+        Dim dtbTime As New DataTable
 
         txtInFlg.Text = 2
         starttime_edit.ShowDialog()
@@ -230,7 +229,7 @@ Public Class kekka_set
         sSql = "SELECT format([start_taikai_time],'hh時mm分ss秒') FROM 大会テーブル " & _
             "WHERE taikai_id = " & txtTaikai_id.Text & _
             " AND kaisu = " & txtKaisu.Text & ";"
-        adapter2 = FP_GetDataAdapter(sSql, "スタートタイム取得", sResult)
+        dtbTime = FP_GetDataAdapter(sSql, "スタートタイム取得", sResult)
 
         If sResult <> "" Then
             MessageBox.Show(sResult, g_cnsTitle, MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -239,9 +238,9 @@ Public Class kekka_set
         End If
 
 
-        If adapter2.Rows.Count > 0 Then
-            If Trim(adapter2.Rows(0).Item(0).ToString) <> "" Then
-                txtTaikaiStartTime.Text = adapter2.Rows(0).Item(0)
+        If dtbTime.Rows.Count > 0 Then
+            If Trim(dtbTime.Rows(0).Item(0).ToString) <> "" Then
+                txtTaikaiStartTime.Text = dtbTime.Rows(0).Item(0)
             End If
         End If
     End Sub
